@@ -1,0 +1,136 @@
+Namespace Printing
+''' <summary>
+''' Prints a query result as fixed-width text pages. Each page repeats the SQL text and the column
+''' names in its header.
+''' </summary>
+Public Class QueryResultPrinter
+    Inherits WelmeRo.Printing.SimpleTextReport
+
+    Private _Result As WelmeRo.DatabaseAccess.DOResult
+    Private _DSO As WelmeRo.DatabaseAccess.IDO
+
+    Private _LocRM As New Resources.ResourceManager(GetType(QueryResultPrinter))
+
+    Public Sub New(ByVal OwnerForm As Form, ByVal DSO As WelmeRo.DatabaseAccess.IDO)
+        MyBase.New(OwnerForm, Nothing)
+
+        _DSO = DSO
+
+        WelmeRo.Printing.SimpleTextReport.Page.HeaderEndLine = 10
+        WelmeRo.Printing.SimpleTextReport.Page.BodyStartLine = 11
+        WelmeRo.Printing.SimpleTextReport.Page.BodyEndLine = 68
+    End Sub
+
+    Public Overloads Sub Print(ByVal SQLString As String)
+        Dim CurrentLine, PageCount, CurrentRow As Integer
+        Dim MaxLines As Integer = WelmeRo.Printing.SimpleTextReport.Page.MaxBodyLines
+        Dim NewBodyPage, NewHeaderPage As PageSection
+
+        _Result = _DSO.GetData(SQLString)
+
+        ' A Nothing result prints nothing and adds no page.
+        If _Result Is Nothing Then Exit Sub
+
+        ' PageCount doubles as the loop flag. Setting it to -1 ends the loop once the current page
+        ' has been added.
+        While PageCount <> -1
+            PageCount += 1
+
+            NewHeaderPage = CreateHeader(PageCount, SQLString)
+            NewBodyPage = New PageSection
+
+            ' CurrentRow carries over, so each page resumes after the last row printed. A page
+            ' holds MaxLines + 1 rows because CurrentLine runs from 0 to MaxLines; with MaxLines
+            ' 57 the first page holds rows 0 to 57.
+            For CurrentRow = CurrentRow To _Result.RowCount
+                NewBodyPage.AddLine(CreateBodyLine(_Result, CurrentRow))
+
+                If CurrentLine = MaxLines Then
+                    CurrentRow += 1
+
+                    CurrentLine = 0
+
+                    Exit For
+                Else
+                    CurrentLine += 1
+                    If CurrentRow >= _Result.RowCount - 1 Then
+                        PageCount = -1
+
+                        Exit For
+                    End If
+                End If
+            Next
+            MyBase.AddPage(NewBodyPage, NewHeaderPage, Nothing)
+        End While
+
+        ' All pages are built first; printing happens once at the end.
+        MyBase.Print(True)
+    End Sub
+
+    Public Overloads Sub PrintSQL()
+
+    End Sub
+
+    Private Function CreateHeader(ByVal PageNumber As Integer, ByVal SQLString As String) As PageSection
+        Dim NewPage As New PageSection
+        Dim CurrentField, SQLIndex, CurrentSQLLine As Integer
+        Dim SQLSubString As String = ""
+        Dim HeaderFields As String = ""
+        Dim CurrentPage As PageSection
+
+        CurrentPage = NewPage
+        With CurrentPage
+            .AddLine(_LocRM.GetString("1") & New String(" "c, 45) & _LocRM.GetString("6") & " " & PageNumber)
+            .AddLine(New String("-"c, 85))
+            .AddLine(_LocRM.GetString("2") & ":")
+
+            ' The SQL text is wrapped at 84 characters per line. Wrapping stops once the header
+            ' holds MaxHeaderLines - 1 lines, and the rest of the SQL is dropped.
+            For SQLIndex = 0 To SQLString.Length - 1
+                SQLSubString &= SQLString.Substring(SQLIndex, 1)
+
+                CurrentSQLLine += 1
+
+                If (CurrentSQLLine > 83) Or (SQLIndex = SQLString.Length - 1) Then
+                    .AddLine(SQLSubString)
+                    SQLSubString = ""
+                    CurrentSQLLine = 0
+                End If
+
+                If .Count >= Page.MaxHeaderLines - 1 Then Exit For
+            Next
+
+            .AddLine(New String("-"c, 85))
+        End With
+
+        HeaderFields = ""
+        For CurrentField = 0 To _Result.FieldCount - 1
+            ' Each name is padded to FieldSize plus one space, the same widths CreateBodyLine
+            ' uses, so the columns line up. PadRight never shortens longer values.
+            HeaderFields &= _Result.FieldName(CurrentField).PadRight(_Result.FieldSize(CurrentField)) & " "
+        Next
+        NewPage.AddLine(HeaderFields)
+
+        Return NewPage
+    End Function
+
+    Private Function CreateBodyLine(ByVal result As WelmeRo.DatabaseAccess.DOResult, ByVal CurrentRow As Integer) As String
+        Dim CurrentField As Integer
+        Dim NewLine As String
+
+
+        ' DBNull prints as blanks. Field 0 is built here because the loop starts at field 1.
+        NewLine = CStr(IIf(result.GetValue(CurrentField, CurrentRow) Is System.DBNull.Value, _
+                    "", _
+                    result.GetValue(CurrentField, CurrentRow))).PadRight(result.FieldSize(CurrentField)) & " "
+        For CurrentField = 1 To result.FieldCount - 1
+            NewLine = NewLine & CStr(IIf(result.GetValue(CurrentField, CurrentRow) Is System.DBNull.Value, _
+                                         "", _
+                                         result.GetValue(CurrentField, CurrentRow))).PadRight(_Result.FieldSize(CurrentField)) & " "
+        Next
+
+        Return NewLine
+    End Function
+
+End Class
+End Namespace

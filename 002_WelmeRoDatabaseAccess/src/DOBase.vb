@@ -413,7 +413,7 @@ Public Class MSAccessDB
 
 #End Region
 
-  Public Property IsolationLevel() As IsolationLevel
+  Public Property IsolationLevel() As IsolationLevel Implements IDO.IsolationLevel
     Get
       Return _IsolationLevel
     End Get
@@ -451,6 +451,12 @@ Public Class MSAccessDB
     ' closed.
     ida = New OleDbDataAdapter(sql, CType(idbc, OleDbConnection))
     Return InternalGetData(idbc, ida)
+  End Function
+
+  Public Function Execute(ByVal sql As String) As Boolean Implements IDO.Execute
+    Dim arr(0) As String
+    arr(0) = sql
+    Return Execute(arr)
   End Function
 
   Public Function Execute(ByVal sql() As String) As Boolean Implements IDO.Execute
@@ -522,6 +528,15 @@ Public Class FoxProDB
     Me.ConnectionString = "Provider=vfpoledb;Data Source=" & _FilePath
   End Sub
 
+  Public Property IsolationLevel() As IsolationLevel Implements IDO.IsolationLevel
+    Get
+      Return _IsolationLevel
+    End Get
+    Set(ByVal Value As IsolationLevel)
+      _IsolationLevel = Value
+    End Set
+  End Property
+
   Public Function ConnectionValid() As Boolean Implements IDO.ConnectionValid
     Dim objCN As New OleDbConnection(ConnectionString)
     Dim isValid As Boolean = InternalConnectionValid(objCN)
@@ -535,6 +550,12 @@ Public Class FoxProDB
     idbc = New OleDbConnection(Me.ConnectionString)
     ida = New OleDbDataAdapter(sql, CType(idbc, OleDbConnection))
     Return MyBase.InternalGetData(idbc, ida)
+  End Function
+
+  Public Function Execute(ByVal sql As String) As Boolean Implements IDO.Execute
+    Dim arr(0) As String
+    arr(0) = sql
+    Return Execute(arr)
   End Function
 
   Public Function Execute(ByVal sql() As String) As Boolean Implements IDO.Execute
@@ -603,6 +624,15 @@ Public Class GenericOleDB
     End Get
   End Property
 
+  Public Property IsolationLevel() As IsolationLevel Implements IDO.IsolationLevel
+    Get
+      Return _IsolationLevel
+    End Get
+    Set(ByVal Value As IsolationLevel)
+      _IsolationLevel = Value
+    End Set
+  End Property
+
   Public Function ConnectionValid() As Boolean Implements IDO.ConnectionValid
     Dim objCN As New OleDbConnection(ConnectionString)
     Dim isValid As Boolean = InternalConnectionValid(objCN)
@@ -616,6 +646,12 @@ Public Class GenericOleDB
     idbc = New OleDbConnection(Me._ConnectionString)
     ida = New OleDbDataAdapter(sql, CType(idbc, OleDbConnection))
     Return MyBase.InternalGetData(idbc, ida)
+  End Function
+
+  Public Function Execute(ByVal sql As String) As Boolean Implements IDO.Execute
+    Dim arr(0) As String
+    arr(0) = sql
+    Return Execute(arr)
   End Function
 
   Public Function Execute(ByVal sql() As String) As Boolean Implements IDO.Execute

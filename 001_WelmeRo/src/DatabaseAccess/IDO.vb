@@ -11,6 +11,10 @@ Public Interface IDO
 
     Function Execute(ByVal sql() As String) As Boolean
 
+    Function Execute(ByVal sql As String) As Boolean
+
+    Property IsolationLevel() As System.Data.IsolationLevel
+
     Function ConnectionValid() As Boolean
 
     Function InternalOpenConnection() As Boolean

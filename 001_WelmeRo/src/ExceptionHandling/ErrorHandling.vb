@@ -116,7 +116,7 @@ Namespace ExceptionHandling
         '''     WelmeRo.ExceptionHandling.ErrorHandling.HandleAppThreadErrors()
         ''' End Sub
         ''' </code></example>
-        <System.Windows.Forms.UserInterfacePermission(System.Security.Permissions.SecurityAction.Demand, Window:=System.Windows.Forms.UserInterfacePermissionWindow.SafeSubWindows)> _
+        <System.Security.Permissions.UIPermission(System.Security.Permissions.SecurityAction.Demand, Window:=System.Security.Permissions.UIPermissionWindow.SafeSubWindows)> _
         Public Shared Sub HandleAppThreadErrors()
             ' While a handler is attached, Windows Forms sends exceptions from the UI message loop
             ' here instead of showing its own dialog, and the application keeps running after the
@@ -127,7 +127,7 @@ Namespace ExceptionHandling
         ''' <summary>
         ''' Removes the event handler that processes errors for WinForms application threads. Responds to Application.ThreadExceptionHandler event.
         ''' </summary>
-        <System.Windows.Forms.UserInterfacePermission(System.Security.Permissions.SecurityAction.Demand, Window:=System.Windows.Forms.UserInterfacePermissionWindow.SafeSubWindows)> _
+        <System.Security.Permissions.UIPermission(System.Security.Permissions.SecurityAction.Demand, Window:=System.Security.Permissions.UIPermissionWindow.SafeSubWindows)> _
         Public Shared Sub UnHandleAppThreadErrors()
             RemoveHandler Application.ThreadException, AddressOf RaiseThreadException
         End Sub
@@ -209,7 +209,7 @@ Namespace ExceptionHandling
         ''' <remarks>
         ''' <permission cref="System.Windows.Forms.UserInterfacePermission">Demands SafeSubWindows. If defined under partial trust, creating this control may throw a SecurityException.</permission>
         ''' </remarks>
-        <System.Windows.Forms.UserInterfacePermission(System.Security.Permissions.SecurityAction.Demand, Window:=System.Windows.Forms.UserInterfacePermissionWindow.SafeSubWindows)> _
+        <System.Security.Permissions.UIPermission(System.Security.Permissions.SecurityAction.Demand, Window:=System.Security.Permissions.UIPermissionWindow.SafeSubWindows)> _
         Private Shared Sub RaiseThreadException(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
             ' Runs on the UI thread that raised the exception, so ShowDialog is modal over the
             ' application. The steps match RaiseGlobalException, but no event is raised

@@ -127,7 +127,7 @@ Public MustInherit Class DOBase
       idbConnection.Open()
       idbConnection.Close()
       Return True
-    Catch exp As DataException
+    Catch exp As Exception When TypeOf exp Is DataException OrElse TypeOf exp Is Common.DbException
       _LastException = exp
       Return False
     End Try
@@ -176,7 +176,7 @@ Public MustInherit Class DOBase
 
   ''' <summary>
   ''' Runs all statements on one connection inside one transaction and commits only after the last
-  ''' one succeeds. A DataException rolls everything back and returns False. The connection is
+  ''' one succeeds. A DataException or a provider's DbException rolls everything back and returns False. The connection is
   ''' always closed. An empty array commits nothing and returns True. The transaction is created
   ''' here, and because it is passed ByVal the caller's variable is never set.
   ''' </summary>
@@ -210,7 +210,7 @@ Public MustInherit Class DOBase
         Next
         idbTransaction.Commit()
         Return True
-      Catch exp As DataException
+      Catch exp As Exception When TypeOf exp Is DataException OrElse TypeOf exp Is Common.DbException
         idbTransaction.Rollback()
         Return False
       End Try

@@ -146,7 +146,6 @@ Partial Class fOpenDB
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.CancelButton = Me.cmdCancel
         Me.ClientSize = New System.Drawing.Size(320, 173)
-        Me.ControlBox = False
         Me.Controls.Add(Me.rbtnLocal)
         Me.Controls.Add(Me.rbtnSystem)
         Me.Controls.Add(Me.cmdCancel)
@@ -160,6 +159,7 @@ Partial Class fOpenDB
         Me.Controls.Add(Me.picGoldKey)
         Me.Controls.Add(Me.lblDescription)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
+        Me.ControlBox = False
         Me.Name = "fOpenDSN"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen

@@ -86,8 +86,9 @@ Partial Public Class fOpenDB
             m_DO.LastException.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
             m_DO.CatchExceptions = True
-            m_DO.UserName = IIf(Me.txtUserName.Text = "", Nothing, "")
-            m_DO.Password = IIf(Me.txtPassword.Text = "", Nothing, "")
+            m_DO.UserName = IIf(Me.txtUserName.Text = "", Nothing, Me.txtUserName.Text)
+            m_DO.Password = IIf(Me.txtPassword.Text = "", Nothing, Me.txtPassword.Text)
+            m_DO.TimeOut = CInt(WelmeRo.Tools.Registry.GetUserRegValue(Kernel.RegistryPath, "TimeOut", 60))
             Dim m_Window As fQueryWindow = New fQueryWindow(m_DO, m_DO.DSN)
             m_Window.MdiParent = Kernel.MainForm
             m_Window.Show()

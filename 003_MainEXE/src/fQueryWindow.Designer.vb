@@ -205,7 +205,7 @@ Partial Class fQueryWindow
         Me.lblStatus.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.lblStatus.Location = New System.Drawing.Point(41, 284)
         Me.lblStatus.Name = "lblStatus"
-        Me.lblStatus.Size = New System.Drawing.Size(92, 13)
+        Me.lblStatus.Size = New System.Drawing.Size(92, 16)
         Me.lblStatus.TabIndex = 2
         Me.lblStatus.Text = "Status"
         Me.lblStatus.TextAlign = System.Drawing.ContentAlignment.MiddleLeft

@@ -71,6 +71,7 @@ End Module
 Public Class DialogAnswer
     Private _Worker As Thread
     Private _Shown As Boolean
+    Public Message As String
 
     Public Sub New(ByVal caption As String, ByVal answer As DialogResult)
         _Worker = New Thread(Sub() Watch(caption, answer))
@@ -84,6 +85,9 @@ Public Class DialogAnswer
             For Each Shown As Form In Application.OpenForms.Cast(Of Form).ToArray
                 If Shown.Text = caption AndAlso Shown.Visible Then
                     _Shown = True
+                    ' Mono's message box keeps its text in a private field.
+                    Dim Field = Shown.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    If Field IsNot Nothing Then Message = CStr(Field.GetValue(Shown))
                     Shown.BeginInvoke(New MethodInvoker(Sub() Shown.DialogResult = answer))
                     Return
                 End If

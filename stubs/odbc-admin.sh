@@ -29,10 +29,14 @@ printf '[%s]\nDriver=SQLite3\nDatabase=%s\n' "$DSN" "$DB" > /tmp/odbc-admin-$$.i
 odbcinst -i -s -h -f /tmp/odbc-admin-$$.ini
 rm -f /tmp/odbc-admin-$$.ini
 
-csharp -e "
+# csharp can fail on its way out after the work is done, so its own last line is checked instead.
+listed=$(csharp -e "
 var path = @\"Software\\ODBC\\ODBC.INI\\ODBC Data Sources\";
 Microsoft.Win32.Registry.CurrentUser.CreateSubKey(path).SetValue(\"$DSN\", \"SQLite3\");
 try { Microsoft.Win32.Registry.LocalMachine.CreateSubKey(path).SetValue(\"$DSN\", \"SQLite3\"); }
 catch (Exception e) { Console.WriteLine(\"System DSN not listed: \" + e.Message); }
-"
+Console.WriteLine(\"listed\");
+" 2>&1) || true
+echo "$listed" | grep -q '^listed$' || { echo "$listed"; exit 1; }
+echo "$listed" | grep -v '^listed$' || true
 echo "DSN $DSN -> $DB"

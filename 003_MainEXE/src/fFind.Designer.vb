@@ -42,7 +42,7 @@ Partial Class fFind
 		  '
 		  Me.Label1.Location = New System.Drawing.Point(6, 22)
 		  Me.Label1.Name = "Label1"
-		  Me.Label1.Size = New System.Drawing.Size(98, 12)
+		  Me.Label1.Size = New System.Drawing.Size(98, 16)
 		  Me.Label1.TabIndex = 1
 		  Me.Label1.Text = "Find what:"
 		  '

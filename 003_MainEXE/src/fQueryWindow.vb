@@ -204,13 +204,13 @@ Public Class fQueryWindow
         ' Colors are stored as ARGB integers, the form that ToArgb gives, and are rebuilt with
         ' Color.FromArgb.
         txtQuery.ForeColor = Color.FromArgb(CInt(WelmeRo.Tools.Registry.GetUserRegValue(Kernel.RegistryPath, "fQueryWindow.txtQuery.ForeColor", System.Drawing.SystemColors.ControlText.ToArgb)))
-        dgvResults.Font = New Font(CStr(WelmeRo.Tools.Registry.GetUserRegValue(Kernel.RegistryPath, "fQueryWindow.dgvResults.Font.FamilyName", "Microsoft Sans Serif")), _
+        dgvResults.Font = New Font(CStr(WelmeRo.Tools.Registry.GetUserRegValue(Kernel.RegistryPath, "fQueryWindow.lvResults.Font.FamilyName", "Microsoft Sans Serif")), _
                                      CType(WelmeRo.Tools.Registry.GetUserRegValue(Kernel.RegistryPath, "fQueryWindow.lvResults.Font.Size", 8.25), Single), _
                                      CType(WelmeRo.Tools.Registry.GetUserRegValue(Kernel.RegistryPath, "fQueryWindow.lvResults.Font.Style", System.Drawing.FontStyle.Regular), FontStyle))
 
         ' step three: set some colors that the user might have chosen
-        dgvResults.BackColor = Color.FromArgb(CInt(WelmeRo.Tools.Registry.GetUserRegValue(Kernel.RegistryPath, "fQueryWindow.dgvResults.BackColor", System.Drawing.SystemColors.Window.ToArgb)))
-        dgvResults.ForeColor = Color.FromArgb(CInt(WelmeRo.Tools.Registry.GetUserRegValue(Kernel.RegistryPath, "fQueryWindow.dgvResults.ForeColor", System.Drawing.SystemColors.ControlText.ToArgb)))
+        dgvResults.BackColor = Color.FromArgb(CInt(WelmeRo.Tools.Registry.GetUserRegValue(Kernel.RegistryPath, "fQueryWindow.lvResults.BackColor", System.Drawing.SystemColors.Window.ToArgb)))
+        dgvResults.ForeColor = Color.FromArgb(CInt(WelmeRo.Tools.Registry.GetUserRegValue(Kernel.RegistryPath, "fQueryWindow.lvResults.ForeColor", System.Drawing.SystemColors.ControlText.ToArgb)))
 
         ' step four: set the listview font properites
         dgvResults.Font = New Font(CStr(WelmeRo.Tools.Registry.GetUserRegValue(Kernel.RegistryPath, "fQueryWindow.lvResults.Items.Font.FamilyName", "Microsoft Sans Serif")), _
@@ -309,7 +309,7 @@ Public Class fQueryWindow
     Private Sub fQueryWindow_Deactivate(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Deactivate
         ' Deactivate resets the main form's menus and toolbar. Activated must therefore enable
         ' every command this window supports each time it gains focus.
-        Kernel.MainForm.ResetControlStates()
+        If Kernel.MainForm.ActiveMdiChild Is Nothing OrElse Kernel.MainForm.ActiveMdiChild Is Me Then Kernel.MainForm.ResetControlStates()
     End Sub
     ' --------------------------------------------------------------------------
     ' Summary:
@@ -490,6 +490,8 @@ Public Class fQueryWindow
         ' Activate runs whether or not a file was chosen, returning focus to this window after the
         ' dialog.
         Activate()
+        ' Mono raises no Activated for a window that is already active, so the title is set here too.
+        OnActivated(EventArgs.Empty)
     End Sub
     ' --------------------------------------------------------------------------
     ' Summary:
@@ -522,6 +524,7 @@ Public Class fQueryWindow
             End If
         End With
         Activate()
+        OnActivated(EventArgs.Empty)
     End Sub
     ' --------------------------------------------------------------------------
     ' Summary:
@@ -567,6 +570,7 @@ Public Class fQueryWindow
             ' be seen.
             tabMain.SelectedIndex = 0
             Activate()
+            txtQuery.Focus()
             FindQueryText = True
         End If
     End Function

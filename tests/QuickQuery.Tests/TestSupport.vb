@@ -7,7 +7,7 @@ Imports System.Threading
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Puts the program's settings key back as it was before the test.
+''' Gives the test an empty settings key and puts the key back as it was afterwards.
 ''' </summary>
 Public Class AppRegistryScope
     Implements IDisposable
@@ -19,6 +19,7 @@ Public Class AppRegistryScope
         For Each Name As String In Key.GetValueNames
             _Saved(Name) = Key.GetValue(Name)
         Next
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(Kernel.RegistryPath, False)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -48,10 +49,11 @@ Public Module Sample
         Dim Info As New ProcessStartInfo("bash", """" & Path.Combine(RepoRoot(), "stubs", "odbc-admin.sh") & """ " & DSN & " " & Path.Combine(Path.GetTempPath(), "quickquery-test.db"))
         Info.UseShellExecute = False
         Info.RedirectStandardOutput = True
+        Info.RedirectStandardError = True
         Dim Script As Process = Process.Start(Info)
-        Script.StandardOutput.ReadToEnd()
+        Dim Output As String = Script.StandardOutput.ReadToEnd() & Script.StandardError.ReadToEnd()
         Script.WaitForExit()
-        Assert.Equal(0, Script.ExitCode)
+        Assert.True(Script.ExitCode = 0, Output)
         Return New OdbcDB(DSN)
     End Function
 
@@ -66,7 +68,8 @@ Public Module Sample
 End Module
 
 ''' <summary>
-''' Answers the first window titled caption that shows within the timeout, as a user's click would.
+''' Answers the first window titled caption that shows within the timeout, as a user would: with a
+''' DialogResult, a file name typed into a file dialog, or the clicks of an action of its own.
 ''' </summary>
 Public Class DialogAnswer
     Private _Worker As Thread
@@ -74,12 +77,20 @@ Public Class DialogAnswer
     Public Message As String
 
     Public Sub New(ByVal caption As String, ByVal answer As DialogResult)
-        _Worker = New Thread(Sub() Watch(caption, answer))
+        Me.New(caption, Sub(dialog) dialog.DialogResult = answer)
+    End Sub
+
+    Public Sub New(ByVal caption As String, ByVal fileName As String)
+        Me.New(caption, Sub(dialog) ChooseFile(dialog, fileName))
+    End Sub
+
+    Public Sub New(ByVal caption As String, ByVal act As Action(Of Form))
+        _Worker = New Thread(Sub() Watch(caption, act))
         _Worker.IsBackground = True
         _Worker.Start()
     End Sub
 
-    Private Sub Watch(ByVal caption As String, ByVal answer As DialogResult)
+    Private Sub Watch(ByVal caption As String, ByVal act As Action(Of Form))
         Dim Clock As Stopwatch = Stopwatch.StartNew
         While Clock.ElapsedMilliseconds < 15000
             For Each Shown As Form In Application.OpenForms.Cast(Of Form).ToArray
@@ -88,12 +99,18 @@ Public Class DialogAnswer
                     ' Mono's message box keeps its text in a private field.
                     Dim Field = Shown.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                     If Field IsNot Nothing Then Message = CStr(Field.GetValue(Shown))
-                    Shown.BeginInvoke(New MethodInvoker(Sub() Shown.DialogResult = answer))
+                    Shown.BeginInvoke(New MethodInvoker(Sub() act(Shown)))
                     Return
                 End If
             Next
             Thread.Sleep(50)
         End While
+    End Sub
+
+    Private Shared Sub ChooseFile(ByVal dialog As Form, ByVal fileName As String)
+        Dim Controls = dialog.Controls.Cast(Of Control)()
+        Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.GetType() Is GetType(ComboBox)).Text = fileName
+        Controls.OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
     End Sub
 
     Public Function WasShown() As Boolean

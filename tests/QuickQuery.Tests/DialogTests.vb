@@ -1,0 +1,204 @@
+Imports System.IO
+Imports WelmeRo.Tools
+
+''' <summary>
+''' P7, P10, P11, P12, P13, P14: the query window's scripts and the program's dialogs.
+''' </summary>
+Public Class DialogTests
+
+    Private Function OpenWindow() As fQueryWindow
+        Kernel.MainForm = New fmdiMain
+        Kernel.MainForm.Show()
+        Dim Source As OdbcDB = Sample.FreshSource()
+        Source.CatchExceptions = True
+        Dim Window As New fQueryWindow(Source, Sample.DSN)
+        Window.MdiParent = Kernel.MainForm
+        Window.Show()
+        Application.DoEvents()
+        Return Window
+    End Function
+
+    Private Function TempScript() As String
+        Return Path.Combine(Path.GetTempPath(), "quickquery-" & Guid.NewGuid.ToString("N") & ".sql")
+    End Function
+
+    <Fact>
+    Public Sub SaveWithNoPathGoesThroughSaveAsAndOpenLoadsTheScript()
+        Using New AppRegistryScope
+            Dim Window As fQueryWindow = OpenWindow()
+            Dim Script As String = TempScript()
+            Window.QueryText = "SELECT Name FROM Customers"
+            Dim SaveAs As New DialogAnswer("Save As", Script)
+            Kernel.MainForm.mnuFile_Save.PerformClick()
+            Assert.True(SaveAs.WasShown())
+            Assert.Equal("SELECT Name FROM Customers", File.ReadAllText(Script))
+            Assert.Equal(Script, Window.CurrentFilePath)
+
+            Dim Other As String = TempScript()
+            File.WriteAllText(Other, "SELECT City FROM Customers")
+            Dim Open As New DialogAnswer("Open", Other)
+            Kernel.MainForm.mnuFile_Open.PerformClick()
+            Assert.True(Open.WasShown())
+            Assert.Equal("SELECT City FROM Customers", Window.QueryText)
+            Assert.Equal(Other, Window.CurrentFilePath)
+            Assert.Equal("DSN - " & Sample.DSN & " - " & Other, Window.Text)
+            Kernel.MainForm.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ClosingAsksToSaveOnlyAfterAChange()
+        Using New AppRegistryScope
+            Dim Window As fQueryWindow = OpenWindow()
+            Window.QueryText = "SELECT 1"
+            Dim Prompt As New DialogAnswer("Quick Query II-" & Sample.DSN, DialogResult.Cancel)
+            Kernel.MainForm.mnuFile_Close.PerformClick()
+            Assert.True(Prompt.WasShown())
+            Assert.Equal("Do you want to save your changes?", Prompt.Message)
+            Assert.False(Window.IsDisposed)
+
+            Dim Script As String = TempScript()
+            Dim SaveAs As New DialogAnswer("Save As", Script)
+            Kernel.MainForm.mnuFile_SaveAs.PerformClick()
+            Assert.True(SaveAs.WasShown())
+            Kernel.MainForm.mnuFile_Close.PerformClick()
+            Assert.True(Window.IsDisposed)
+            Kernel.MainForm.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FindSelectsTheNextMatchAndWrapsFromTheEnd()
+        Using New AppRegistryScope
+            Dim Window As fQueryWindow = OpenWindow()
+            Window.QueryText = "SELECT Name FROM Customers WHERE Name LIKE 'C%'"
+            Window.txtQuery.Select(Window.QueryText.Length, 0)
+            Dim Finder As New fFind
+            Finder.Show(Kernel.MainForm)
+            Finder.txtFind.Text = "NAME"
+            Finder.cmdFind.PerformClick()
+            Assert.Equal(7, Window.txtQuery.SelectionStart)
+            Assert.Equal(4, Window.txtQuery.SelectionLength)
+            Window.txtQuery.Select(12, 0)
+            Finder.cmdFind.PerformClick()
+            Assert.Equal(33, Window.txtQuery.SelectionStart)
+            Finder.Dispose()
+            Kernel.MainForm.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OptionsOkStoresTheSettingsAndOpenWindowsTakeThem()
+        Using New AppRegistryScope
+            Dim Window As fQueryWindow = OpenWindow()
+            Registry.SetUserRegValue(Kernel.RegistryPath, "fQueryWindow.txtQuery.BackColor", Color.LightYellow.ToArgb)
+            Registry.SetUserRegValue(Kernel.RegistryPath, "fQueryWindow.lvResults.Items.BackColor", Color.LightBlue.ToArgb)
+            Dim Answer As New DialogAnswer("Options", Sub(dialog)
+                                                          Dim Options As fOptions = dialog
+                                                          Options.txtName.Text = "Ann Smith"
+                                                          Options.txtCompany.Text = "Smith Ltd"
+                                                          Options.nudTimeOut.Value = 30
+                                                          Options.cmdOK.PerformClick()
+                                                      End Sub)
+            Kernel.MainForm.mnuTools_Options.PerformClick()
+            Assert.True(Answer.WasShown())
+            Assert.Equal("Ann Smith", Registry.GetUserRegValue(Kernel.RegistryPath, "Name", ""))
+            Assert.Equal("Smith Ltd", Registry.GetUserRegValue(Kernel.RegistryPath, "Company", ""))
+            Assert.Equal(30, CInt(Registry.GetUserRegValue(Kernel.RegistryPath, "TimeOut", 0)))
+            Assert.Equal(Color.LightYellow.ToArgb, Window.txtQuery.BackColor.ToArgb)
+            Assert.Equal(Color.LightBlue.ToArgb, Window.dgvResults.BackgroundColor.ToArgb)
+            Kernel.MainForm.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OptionsCancelStoresNothing()
+        Using New AppRegistryScope
+            Registry.SetUserRegPath(Kernel.RegistryPath)
+            Registry.SetUserRegValue(Kernel.RegistryPath, "Name", "Ann Smith")
+            Dim Options As New fOptions(Kernel.RegistryPath)
+            Options.Show()
+            Options.txtName.Text = "Someone Else"
+            Options.nudTimeOut.Value = 5
+            Options.cmdCancel.PerformClick()
+            Assert.Equal("Ann Smith", Registry.GetUserRegValue(Kernel.RegistryPath, "Name", ""))
+            Assert.Equal("", Registry.GetUserRegValue(Kernel.RegistryPath, "TimeOut", ""))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTheAssemblyAndRegistrationDetails()
+        Using New AppRegistryScope
+            Registry.SetUserRegPath(Kernel.RegistryPath)
+            Registry.SetUserRegValue(Kernel.RegistryPath, "Name", "Ann Smith")
+            Dim About As New fAbout
+            About.Show()
+            Assert.Equal("About Quick Query II", About.Text)
+            Assert.Equal("Version  2.0.0.0", About.lblVersion.Text)
+            Assert.Equal("A query tool for ODBC and OLE DB data sources.", About.lblAppDesc.Text)
+            Assert.Equal("Copyright © Fabrikam Software Co.", About.lblCopyright.Text)
+            Assert.Equal("Ann Smith", About.lblCustomer.Text)
+            Assert.Equal("Unregistered Company", About.lblRegCompany.Text)
+            About.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WindowMenuArrangesTheWindowsAndCloseClosesTheActiveOne()
+        Using New AppRegistryScope
+            Dim First As fQueryWindow = OpenWindow()
+            Kernel.MainForm.mnuFile_NewWin.PerformClick()
+            Application.DoEvents()
+            Dim Second As fQueryWindow = Kernel.MainForm.ActiveMdiChild
+            Assert.NotSame(First, Second)
+            Assert.True(Kernel.MainForm.mnuTools_RunQuery.Enabled)
+            Assert.True(Kernel.MainForm.tbMain.Buttons(8).Enabled)
+
+            Kernel.MainForm.mnuWindow_TileVertical.PerformClick()
+            Assert.Equal(First.Top, Second.Top)
+            Assert.NotEqual(First.Left, Second.Left)
+            Kernel.MainForm.mnuWindow_TileHorizontal.PerformClick()
+            Assert.Equal(First.Left, Second.Left)
+            Assert.NotEqual(First.Top, Second.Top)
+            Kernel.MainForm.mnuWindow_Cascade.PerformClick()
+            Assert.NotEqual(First.Location, Second.Location)
+            Assert.True(Kernel.MainForm.mnuWindows_Windows.MdiList)
+
+            Kernel.MainForm.mnuFile_Close.PerformClick()
+            Kernel.MainForm.mnuFile_Close.PerformClick()
+            Application.DoEvents()
+            Assert.Empty(Kernel.MainForm.MdiChildren)
+            Assert.False(Kernel.MainForm.mnuTools_RunQuery.Enabled)
+            Assert.False(Kernel.MainForm.tbMain.Buttons(8).Enabled)
+            Kernel.MainForm.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ClipboardCommandsCopyTheResultsAndEditTheQuery()
+        Using New AppRegistryScope
+            Dim Window As fQueryWindow = OpenWindow()
+            Window.QueryText = "SELECT * FROM Customers WHERE Id = 2"
+            Window.ExecuteCurrentQuery()
+            Sample.PumpUntil(Function() Not Window.DSOThread.IsAlive)
+            Application.DoEvents()
+            Window.CopyColumnNamesToolStripMenuItem.PerformClick()
+            Assert.Equal("Id,Name,City", WelmeRo.Tools.Clipboard.GetClipboardText())
+            Window.dgvResults.Rows(0).Selected = True
+            Window.CopyRowDataToolStripMenuItem.PerformClick()
+            Assert.Equal("2,Customer 2,Austin", WelmeRo.Tools.Clipboard.GetClipboardText())
+
+            Window.txtQuery.Select(0, 7)
+            Window.CutToolStripMenuItem.PerformClick()
+            Assert.Equal("* FROM Customers WHERE Id = 2", Window.QueryText)
+            Window.txtQuery.Select(Window.QueryText.Length, 0)
+            Window.PasteToolStripMenuItem.PerformClick()
+            Assert.Equal("* FROM Customers WHERE Id = 2SELECT ", Window.QueryText)
+            Window.txtQuery.Select(0, 6)
+            Window.CopyToolStripMenuItem.PerformClick()
+            Assert.Equal("* FROM", WelmeRo.Tools.Clipboard.GetClipboardText())
+            Kernel.MainForm.Dispose()
+        End Using
+    End Sub
+
+End Class

@@ -255,23 +255,19 @@ Public MustInherit Class DOBase
     _LastException = Nothing
     ds.Locale = CultureInfo.InvariantCulture
     idbDataAdapter.SelectCommand.CommandTimeout = Me.TimeOut
-    If (Me.CatchExceptions) Then
-      Try
-        idbDataAdapter.Fill(ds)
-        If Not xmlFilePath Is Nothing Then
-          If writeSchema Then
-            ds.WriteXml(xmlFilePath, XmlWriteMode.WriteSchema)
-          Else
-            ds.WriteXml(xmlFilePath, XmlWriteMode.IgnoreSchema)
-          End If
-
-        End If
-      Catch ex As Exception
-        _LastException = ex
-      End Try
-    Else
+    Try
       idbDataAdapter.Fill(ds)
-    End If
+      If Not xmlFilePath Is Nothing Then
+        If writeSchema Then
+          ds.WriteXml(xmlFilePath, XmlWriteMode.WriteSchema)
+        Else
+          ds.WriteXml(xmlFilePath, XmlWriteMode.IgnoreSchema)
+        End If
+
+      End If
+    Catch ex As Exception When Me.CatchExceptions
+      _LastException = ex
+    End Try
     ' Closed explicitly in case the connection was left open.
     idbConnection.Close()
     Return True
@@ -304,35 +300,31 @@ Public MustInherit Class DOBase
     _LastException = Nothing
     ds.Locale = CultureInfo.InvariantCulture
     idbDataAdapter.SelectCommand.CommandTimeout = Me.TimeOut
-    If (Me.CatchExceptions) Then
-      Try
-        idbDataAdapter.Fill(ds)
-        ' StreamWriter with a path overwrites any existing file and writes UTF-8.
-        sw = New StreamWriter(csvFilePath)
-        If Not ds.Tables(0).Rows.Count = 0 Then
-          For i = 0 To ds.Tables(0).Rows.Count - 1
-            For k = 0 To ds.Tables(0).Columns.Count - 1
-              sb.Append(ControlChars.Quote)
-              If ds.Tables(0).Rows(i).Item(k) Is DBNull.Value Then
-                sb.Append("")
-              Else
-                sb.Append(ds.Tables(0).Rows(i).Item(k))
-              End If
-              sb.Append(ControlChars.Quote)
-              If k < ds.Tables(0).Columns.Count - 1 Then sb.Append(",")
-            Next
-            sw.WriteLine(sb.ToString)
-            ' Emptied so the builder can be reused for the next row.
-            sb.Remove(0, sb.Length)
-          Next
-        End If
-        sw.Close()
-      Catch ex As Exception
-        _LastException = ex
-      End Try
-    Else
+    Try
       idbDataAdapter.Fill(ds)
-    End If
+      ' StreamWriter with a path overwrites any existing file and writes UTF-8.
+      sw = New StreamWriter(csvFilePath)
+      If Not ds.Tables(0).Rows.Count = 0 Then
+        For i = 0 To ds.Tables(0).Rows.Count - 1
+          For k = 0 To ds.Tables(0).Columns.Count - 1
+            sb.Append(ControlChars.Quote)
+            If ds.Tables(0).Rows(i).Item(k) Is DBNull.Value Then
+              sb.Append("")
+            Else
+              sb.Append(ds.Tables(0).Rows(i).Item(k))
+            End If
+            sb.Append(ControlChars.Quote)
+            If k < ds.Tables(0).Columns.Count - 1 Then sb.Append(",")
+          Next
+          sw.WriteLine(sb.ToString)
+          ' Emptied so the builder can be reused for the next row.
+          sb.Remove(0, sb.Length)
+        Next
+      End If
+      sw.Close()
+    Catch ex As Exception When Me.CatchExceptions
+      _LastException = ex
+    End Try
     idbConnection.Close()
     Return True
   End Function

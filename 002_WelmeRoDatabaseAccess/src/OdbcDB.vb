@@ -218,7 +218,7 @@ Public Class OdbcDB
 
         Dim odbc As New System.Data.Odbc.OdbcConnection(ConnectionString)
         Dim da As New System.Data.Odbc.OdbcDataAdapter(sql, odbc)
-        Return InternalGetDataToXml(odbc, da, xmlFilePath)
+        Return InternalGetDataToXml(odbc, da, xmlFilePath, writeSchema)
 
     End Function
 

@@ -183,7 +183,7 @@ Public Class SqlServerDB
 
         Dim oleConn As New OleDbConnection(ConnectionString)
         Dim oleDA As New OleDbDataAdapter(sql, oleConn)
-        Return InternalGetDataToXml(oleConn, oleDA, xmlFilePath)
+        Return InternalGetDataToXml(oleConn, oleDA, xmlFilePath, writeSchema)
 
     End Function
 

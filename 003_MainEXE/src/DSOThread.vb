@@ -140,6 +140,8 @@ Public Class DSOThread
                 _DSO.GetDataToCsv(Me.QueryString, _ExportFilePath)
             Case ExportDirection.ExportXML
                 _DSO.GetDataToXml(_QueryString, _ExportFilePath, True)
+            Case ExportDirection.ExportExcel
+                ExcelExportThreadStart()
         End Select
 
         ' Failures are detected through LastException. An exception thrown by the calls above
@@ -169,7 +171,39 @@ Public Class DSOThread
         End If
     End Sub
 
+    ''' <summary>
+    ''' Writes the query's result to FilePath as an Excel workbook: one sheet, the column names in
+    ''' the first row, then the rows. A failed query is left in the data source's LastException and
+    ''' writes nothing.
+    ''' </summary>
     Private Sub ExcelExportThreadStart()
+        Dim Result As DOResult = _DSO.GetData(_QueryString)
+        If Not _DSO.LastException Is Nothing Then Exit Sub
 
+        Dim Book As New NPOI.HSSF.UserModel.HSSFWorkbook
+        Dim Sheet As NPOI.SS.UserModel.ISheet = Book.CreateSheet("Results")
+        Dim Row As NPOI.SS.UserModel.IRow = Sheet.CreateRow(0)
+        Dim Value As Object
+        Dim i, j As Integer
+
+        For j = 0 To Result.FieldCount - 1
+            Row.CreateCell(j).SetCellValue(Result.FieldName(j))
+        Next
+        For i = 0 To Result.RowCount - 1
+            Row = Sheet.CreateRow(i + 1)
+            For j = 0 To Result.FieldCount - 1
+                Value = Result.GetValue(i, j)
+                ' Numbers stay numbers; a database null leaves the cell empty.
+                If TypeOf Value Is Decimal OrElse TypeOf Value Is Double OrElse TypeOf Value Is Single OrElse TypeOf Value Is Integer OrElse TypeOf Value Is Long OrElse TypeOf Value Is Short Then
+                    Row.CreateCell(j).SetCellValue(CDbl(Value))
+                ElseIf Not Value Is DBNull.Value Then
+                    Row.CreateCell(j).SetCellValue(CStr(Value))
+                End If
+            Next
+        Next
+
+        Using Output As New System.IO.FileStream(_ExportFilePath, System.IO.FileMode.Create)
+            Book.Write(Output)
+        End Using
     End Sub
 End Class

@@ -68,7 +68,7 @@ Public Module Sample
 End Module
 
 ''' <summary>
-''' Answers the first window titled caption that shows within the timeout, as a user would: with a
+''' Answers the first window titled caption (or of that type name) that shows within the timeout, as a user would: with a
 ''' DialogResult, a file name typed into a file dialog, or the clicks of an action of its own.
 ''' </summary>
 Public Class DialogAnswer
@@ -94,7 +94,7 @@ Public Class DialogAnswer
         Dim Clock As Stopwatch = Stopwatch.StartNew
         While Clock.ElapsedMilliseconds < 15000
             For Each Shown As Form In Application.OpenForms.Cast(Of Form).ToArray
-                If Shown.Text = caption AndAlso Shown.Visible Then
+                If (Shown.Text = caption OrElse Shown.GetType().Name = caption) AndAlso Shown.Visible Then
                     _Shown = True
                     ' Mono's message box keeps its text in a private field.
                     Dim Field = Shown.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)

@@ -10,6 +10,7 @@ Public Class QueryResultPrinter
     Private _DSO As WelmeRo.DatabaseAccess.IDO
 
     Private _LocRM As New Resources.ResourceManager(GetType(QueryResultPrinter))
+    Private _Widths() As Integer
 
     Public Sub New(ByVal OwnerForm As Form, ByVal DSO As WelmeRo.DatabaseAccess.IDO)
         MyBase.New(OwnerForm, Nothing)
@@ -30,6 +31,7 @@ Public Class QueryResultPrinter
 
         ' A Nothing result prints nothing and adds no page.
         If _Result Is Nothing Then Exit Sub
+        SetColumnWidths()
 
         ' PageCount doubles as the loop flag. Setting it to -1 ends the loop once the current page
         ' has been added.
@@ -105,9 +107,9 @@ Public Class QueryResultPrinter
 
         HeaderFields = ""
         For CurrentField = 0 To _Result.FieldCount - 1
-            ' Each name is padded to FieldSize plus one space, the same widths CreateBodyLine
-            ' uses, so the columns line up. PadRight never shortens longer values.
-            HeaderFields &= _Result.FieldName(CurrentField).PadRight(_Result.FieldSize(CurrentField)) & " "
+            ' Each name is padded to its column's width plus one space, the same widths
+            ' CreateBodyLine uses, so the columns line up.
+            HeaderFields &= _Result.FieldName(CurrentField).PadRight(_Widths(CurrentField)) & " "
         Next
         NewPage.AddLine(HeaderFields)
 
@@ -120,17 +122,32 @@ Public Class QueryResultPrinter
 
 
         ' DBNull prints as blanks. Field 0 is built here because the loop starts at field 1.
-        NewLine = CStr(IIf(result.GetValue(CurrentField, CurrentRow) Is System.DBNull.Value, _
+        NewLine = CStr(IIf(result.GetValue(CurrentRow, CurrentField) Is System.DBNull.Value, _
                     "", _
-                    result.GetValue(CurrentField, CurrentRow))).PadRight(result.FieldSize(CurrentField)) & " "
+                    result.GetValue(CurrentRow, CurrentField))).PadRight(_Widths(CurrentField)) & " "
         For CurrentField = 1 To result.FieldCount - 1
-            NewLine = NewLine & CStr(IIf(result.GetValue(CurrentField, CurrentRow) Is System.DBNull.Value, _
+            NewLine = NewLine & CStr(IIf(result.GetValue(CurrentRow, CurrentField) Is System.DBNull.Value, _
                                          "", _
-                                         result.GetValue(CurrentField, CurrentRow))).PadRight(_Result.FieldSize(CurrentField)) & " "
+                                         result.GetValue(CurrentRow, CurrentField))).PadRight(_Widths(CurrentField)) & " "
         Next
 
         Return NewLine
     End Function
+
+    ''' <summary>
+    ''' One width per column for the header and the body: the longest of the column's name, its
+    ''' values and its FieldSize, which is -1 when no length is set.
+    ''' </summary>
+    Private Sub SetColumnWidths()
+        Dim Field, Row As Integer
+        ReDim _Widths(_Result.FieldCount - 1)
+        For Field = 0 To _Result.FieldCount - 1
+            _Widths(Field) = Math.Max(_Result.FieldSize(Field), _Result.FieldName(Field).Length)
+            For Row = 0 To _Result.RowCount - 1
+                _Widths(Field) = Math.Max(_Widths(Field), CStr(IIf(_Result.GetValue(Row, Field) Is System.DBNull.Value, "", _Result.GetValue(Row, Field))).Length)
+            Next
+        Next
+    End Sub
 
 End Class
 End Namespace

@@ -22,7 +22,7 @@ Public MustInherit Class DOBase
   ''' </summary>
   Private _CatchExceptions As Boolean
   Private _ConnectionString As String
-  Private _LastException As Exception
+  Friend _LastException As Exception
   ''' <summary>
   ''' Applied to every command. Left unset it stays 0, which ADO.NET treats as no time limit.
   ''' </summary>
@@ -438,10 +438,16 @@ Public Class MSAccessDB
   <CLSCompliant(False)> Public Overloads Function GetData(ByVal sql As String) As DOResult Implements IDO.GetData
     Dim idbc As IDbConnection
     Dim ida As IDbDataAdapter
-    idbc = New OleDbConnection(Me.ConnectionString)
-    ' The adapter shares this connection, and Fill opens and closes it itself when it starts
-    ' closed.
-    ida = New OleDbDataAdapter(sql, CType(idbc, OleDbConnection))
+    Try
+      idbc = New OleDbConnection(Me.ConnectionString)
+      ' The adapter shares this connection, and Fill opens and closes it itself when it starts
+      ' closed.
+      ida = New OleDbDataAdapter(sql, CType(idbc, OleDbConnection))
+    Catch ex As Exception When CatchExceptions
+      ' Mono has no OLE DB provider, so the connection fails here; kept as a failed Fill would be.
+      _LastException = ex
+      Return New DOResult(New DataSet)
+    End Try
     Return InternalGetData(idbc, ida)
   End Function
 
@@ -539,8 +545,14 @@ Public Class FoxProDB
   <CLSCompliant(False)> Public Overloads Function GetData(ByVal sql As String) As DOResult Implements IDO.GetData
     Dim idbc As IDbConnection
     Dim ida As IDbDataAdapter
-    idbc = New OleDbConnection(Me.ConnectionString)
-    ida = New OleDbDataAdapter(sql, CType(idbc, OleDbConnection))
+    Try
+      idbc = New OleDbConnection(Me.ConnectionString)
+      ida = New OleDbDataAdapter(sql, CType(idbc, OleDbConnection))
+    Catch ex As Exception When CatchExceptions
+      ' Mono has no OLE DB provider, so the connection fails here; kept as a failed Fill would be.
+      _LastException = ex
+      Return New DOResult(New DataSet)
+    End Try
     Return MyBase.InternalGetData(idbc, ida)
   End Function
 
@@ -635,8 +647,14 @@ Public Class GenericOleDB
   <CLSCompliant(False)> Public Overloads Function GetData(ByVal sql As String) As DOResult Implements IDO.GetData
     Dim idbc As IDbConnection
     Dim ida As IDbDataAdapter
-    idbc = New OleDbConnection(Me._ConnectionString)
-    ida = New OleDbDataAdapter(sql, CType(idbc, OleDbConnection))
+    Try
+      idbc = New OleDbConnection(Me._ConnectionString)
+      ida = New OleDbDataAdapter(sql, CType(idbc, OleDbConnection))
+    Catch ex As Exception When CatchExceptions
+      ' Mono has no OLE DB provider, so the connection fails here; kept as a failed Fill would be.
+      _LastException = ex
+      Return New DOResult(New DataSet)
+    End Try
     Return MyBase.InternalGetData(idbc, ida)
   End Function
 

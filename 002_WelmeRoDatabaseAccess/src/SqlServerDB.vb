@@ -159,8 +159,16 @@ Public Class SqlServerDB
 
         ' A new connection and adapter are created on every call. This method does not dispose
         ' either of them.
-        Dim oleConn As New OleDbConnection(ConnectionString)
-        Dim oleDA As New OleDbDataAdapter(sql, oleConn)
+        Dim oleConn As OleDbConnection
+        Dim oleDA As OleDbDataAdapter
+        Try
+            oleConn = New OleDbConnection(ConnectionString)
+            oleDA = New OleDbDataAdapter(sql, oleConn)
+        Catch ex As Exception When CatchExceptions
+            ' Mono has no OLE DB provider, so the connection fails here; kept as a failed Fill would be.
+            _LastException = ex
+            Return New DOResult(New DataSet)
+        End Try
         Return InternalGetData(oleConn, oleDA)
 
     End Function

@@ -92,10 +92,13 @@ Public Class fOpenDatabase
         Next
 
         Dim MyDB As IDO = DirectCast(Activator.CreateInstance(_CurrentType, Parameters), IDO)
+        ' As in fOpenDB, a failing query is kept in LastException and shown as "Query Error".
+        DirectCast(MyDB, DOBase).CatchExceptions = True
         ' The first constructor argument is handed on to the query window as a String.
         Dim bla As New fQueryWindow(MyDB, CType(Parameters(0), String))
-        ' Shown modeless, owned by the main form, so this dialog stays open.
-        bla.Show(Kernel.MainForm)
+        ' Shown inside the main window, as fOpenDB does; this dialog stays open.
+        bla.MdiParent = Kernel.MainForm
+        bla.Show()
     End Sub
 
 End Class

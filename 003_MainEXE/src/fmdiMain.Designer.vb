@@ -123,6 +123,7 @@ Partial Class fmdiMain
         Me.tbMain_Export = New System.Windows.Forms.ToolBarButton
         Me.tbMain_Sep3 = New System.Windows.Forms.ToolBarButton
         Me.tbMain_Search = New System.Windows.Forms.ToolBarButton
+        Me.tbMain_OpenDatabase = New System.Windows.Forms.ToolBarButton
         Me.ilsToolBarButtons = New System.Windows.Forms.ImageList(Me.components)
         Me.staMain = New System.Windows.Forms.StatusBar
         Me.stapnlStatus = New System.Windows.Forms.StatusBarPanel
@@ -310,7 +311,7 @@ Partial Class fmdiMain
         'tbMain
         '
         Me.tbMain.Appearance = System.Windows.Forms.ToolBarAppearance.Flat
-        Me.tbMain.Buttons.AddRange(New System.Windows.Forms.ToolBarButton() {Me.tbMain_Logon, Me.tbMain_New, Me.tbMain_Sep0, Me.tbMain_Open, Me.tbMain_Close, Me.tbMain_Save, Me.tbMain_Print, Me.tbMain_Sep1, Me.tbMain_Run, Me.tbMain_Stop, Me.tbMain_Sep2, Me.tbMain_Export, Me.tbMain_Sep3, Me.tbMain_Search})
+        Me.tbMain.Buttons.AddRange(New System.Windows.Forms.ToolBarButton() {Me.tbMain_Logon, Me.tbMain_New, Me.tbMain_Sep0, Me.tbMain_Open, Me.tbMain_Close, Me.tbMain_Save, Me.tbMain_Print, Me.tbMain_Sep1, Me.tbMain_Run, Me.tbMain_Stop, Me.tbMain_Sep2, Me.tbMain_Export, Me.tbMain_Sep3, Me.tbMain_Search, Me.tbMain_OpenDatabase})
         Me.tbMain.DropDownArrows = True
         Me.tbMain.ImageList = Me.ilsToolBarButtons
         Me.tbMain.Location = New System.Drawing.Point(0, 0)
@@ -398,6 +399,12 @@ Partial Class fmdiMain
         Me.tbMain_Search.ImageIndex = 9
         Me.tbMain_Search.Name = "tbMain_Search"
         Me.tbMain_Search.Text = "Search"
+        '
+        'tbMain_OpenDatabase
+        '
+        Me.tbMain_OpenDatabase.ImageIndex = 0
+        Me.tbMain_OpenDatabase.Name = "tbMain_OpenDatabase"
+        Me.tbMain_OpenDatabase.Text = "Open By Type"
         '
         'ilsToolBarButtons
         '

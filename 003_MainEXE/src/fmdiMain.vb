@@ -192,6 +192,11 @@ Public Class fmdiMain
                 Me.mnuTools_StopQuery.PerformClick()
             Case 11
                 Me.mnuFile_Export.PerformClick()
+            Case 13
+                Me.mnuTools_Find.PerformClick()
+            Case 14 'Open Database by type
+                Dim OpenDatabase As New fOpenDatabase
+                OpenDatabase.ShowDialog(Me)
         End Select
     End Sub
 

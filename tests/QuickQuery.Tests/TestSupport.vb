@@ -113,8 +113,86 @@ Public Class DialogAnswer
         Controls.OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
     End Sub
 
+    Public ReadOnly Property Done() As Boolean
+        Get
+            Return Not _Worker.IsAlive
+        End Get
+    End Property
+
     Public Function WasShown() As Boolean
         _Worker.Join()
         Return _Shown
     End Function
+End Class
+
+''' <summary>
+''' Takes one message on 127.0.0.1 port 25, where the hosts file points mail.errorreports.example,
+''' answering as an SMTP server does.
+''' </summary>
+Public Class MailCatcher
+    Implements IDisposable
+
+    Private _Listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 25)
+    Private _Worker As Thread
+    Private _Message As String
+
+    Public Sub New()
+        _Listener.Start()
+        _Worker = New Thread(AddressOf Serve)
+        _Worker.IsBackground = True
+        _Worker.Start()
+    End Sub
+
+    Private Sub Serve()
+        Try
+            Using Client As Net.Sockets.TcpClient = _Listener.AcceptTcpClient()
+                Dim Reader As New StreamReader(Client.GetStream())
+                Dim Writer As New StreamWriter(Client.GetStream())
+                Dim Data As New Text.StringBuilder
+                Dim InData As Boolean
+                Writer.NewLine = vbCrLf
+                Writer.AutoFlush = True
+                Writer.WriteLine("220 localhost")
+                Do
+                    Dim Line As String = Reader.ReadLine()
+                    If Line Is Nothing Then Exit Do
+                    If InData AndAlso Line = "." Then
+                        InData = False
+                        _Message = Data.ToString
+                        Writer.WriteLine("250 OK")
+                    ElseIf InData Then
+                        Data.Append(Line).Append(vbCrLf)
+                    ElseIf Line.StartsWith("DATA") Then
+                        InData = True
+                        Writer.WriteLine("354 End with .")
+                    ElseIf Line.StartsWith("QUIT") Then
+                        Writer.WriteLine("221 Bye")
+                        Exit Do
+                    Else
+                        Writer.WriteLine("250 OK")
+                    End If
+                Loop
+            End Using
+        Catch ex As Net.Sockets.SocketException
+            ' Stopped before a message came.
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The message's headers and its body, decoded when it was sent as base64; Nothing when no
+    ''' message came within the timeout.
+    ''' </summary>
+    Public Function WaitForMessage(ByVal timeoutMs As Integer) As String
+        _Worker.Join(timeoutMs)
+        If _Message Is Nothing Then Return Nothing
+        Dim Parts() As String = _Message.Split(New String() {vbCrLf & vbCrLf}, 2, StringSplitOptions.None)
+        If Parts.Length = 2 AndAlso Parts(0).Contains("Content-Transfer-Encoding: base64") Then
+            Return Parts(0) & vbCrLf & vbCrLf & Text.Encoding.UTF8.GetString(Convert.FromBase64String(Parts(1).Replace(vbCrLf, "")))
+        End If
+        Return _Message
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _Listener.Stop()
+    End Sub
 End Class

@@ -44,7 +44,9 @@ Namespace Tools
             Dim oData As IDataObject = System.Windows.Forms.Clipboard.GetDataObject
             ' Returns Nothing when the clipboard holds no text. Text placed by any program is
             ' returned, not only text set through SetClipboardText.
-            Return CStr(System.Windows.Forms.Clipboard.GetDataObject.GetData(DataFormats.Text))
+            ' Mono gives no data object at all for a cleared clipboard.
+            If oData Is Nothing Then Return Nothing
+            Return CStr(oData.GetData(DataFormats.Text))
         End Function
 
     End Class

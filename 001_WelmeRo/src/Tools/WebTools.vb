@@ -53,7 +53,7 @@ Namespace Tools
                     BasePath = BasePath.Substring(0, BasePath.Length - 1)
                 End If
                 MapToRawUrl = String.Format("http://{0}", HttpContext.Current.Request.Url.Authority & _
-                    HttpContext.Current.Request.ApplicationPath + physicalPath.Replace(BasePath, "").Replace("\", "/"))
+                    HttpContext.Current.Request.ApplicationPath.TrimEnd("/"c) + physicalPath.Replace(BasePath, "").Replace("\", "/"))
             End If
         End Function
 

@@ -315,8 +315,8 @@ Public Class OdbcDB
     Public Shared Function GetDSNList(ByVal local As Boolean, ByVal system As Boolean) As String()
 
         Dim localCkl(), masterCkl() As String
-        If system = True Then masterCkl = Registry.GetMachineRegKeyList(_ODBCRegPath & "\ODBC Data Sources")
-        If local = True Then localCkl = Registry.GetUserRegKeyList(_ODBCRegPath & "\ODBC Data Sources")
+        If system = True Then masterCkl = Registry.GetMachineRegKeyList(_ODBCRegPath & "ODBC Data Sources")
+        If local = True Then localCkl = Registry.GetUserRegKeyList(_ODBCRegPath & "ODBC Data Sources")
         If masterCkl Is Nothing Then Return localCkl
         If localCkl Is Nothing Then Return masterCkl
         ' Only reached when both lists were requested and both were found.

@@ -54,8 +54,7 @@ Public Class QueryWindowTests
     <Fact>
     Public Sub FailedConnectionShowsTheDriversMessage()
         Using New AppRegistryScope
-            ' The same path string as OdbcDB.GetDSNList, so that Mono's registry cache sees the value.
-            Dim ListPath As String = OdbcDB.ODBCRegistryPath & "\ODBC Data Sources"
+            Dim ListPath As String = OdbcDB.ODBCRegistryPath & "ODBC Data Sources"
             WelmeRo.Tools.Registry.SetUserRegPath(ListPath)
             WelmeRo.Tools.Registry.SetUserRegValue(ListPath, "QuickQueryNoSuchDSN", "SQLite3")
             Try

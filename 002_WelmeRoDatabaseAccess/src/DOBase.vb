@@ -22,7 +22,7 @@ Public MustInherit Class DOBase
   ''' </summary>
   Private _CatchExceptions As Boolean
   Private _ConnectionString As String
-  Friend _LastException As Exception
+  Private _LastException As Exception
   ''' <summary>
   ''' Applied to every command. Left unset it stays 0, which ADO.NET treats as no time limit.
   ''' </summary>
@@ -172,6 +172,15 @@ Public MustInherit Class DOBase
       idbDataAdapter.Fill(ds)
     End If
     Return New DOResult(ds)
+  End Function
+
+  ''' <summary>
+  ''' Keeps a provider's failure to create its connection as InternalGetData keeps a failed Fill.
+  ''' Mono has no OLE DB provider, so every OLE DB query fails this way there.
+  ''' </summary>
+  Protected Function InternalProviderFailed(ByVal exp As Exception) As DOResult
+    _LastException = exp
+    Return New DOResult(New DataSet)
   End Function
 
   ''' <summary>
@@ -444,9 +453,7 @@ Public Class MSAccessDB
       ' closed.
       ida = New OleDbDataAdapter(sql, CType(idbc, OleDbConnection))
     Catch ex As Exception When CatchExceptions
-      ' Mono has no OLE DB provider, so the connection fails here; kept as a failed Fill would be.
-      _LastException = ex
-      Return New DOResult(New DataSet)
+      Return InternalProviderFailed(ex)
     End Try
     Return InternalGetData(idbc, ida)
   End Function
@@ -549,9 +556,7 @@ Public Class FoxProDB
       idbc = New OleDbConnection(Me.ConnectionString)
       ida = New OleDbDataAdapter(sql, CType(idbc, OleDbConnection))
     Catch ex As Exception When CatchExceptions
-      ' Mono has no OLE DB provider, so the connection fails here; kept as a failed Fill would be.
-      _LastException = ex
-      Return New DOResult(New DataSet)
+      Return InternalProviderFailed(ex)
     End Try
     Return MyBase.InternalGetData(idbc, ida)
   End Function
@@ -651,9 +656,7 @@ Public Class GenericOleDB
       idbc = New OleDbConnection(Me._ConnectionString)
       ida = New OleDbDataAdapter(sql, CType(idbc, OleDbConnection))
     Catch ex As Exception When CatchExceptions
-      ' Mono has no OLE DB provider, so the connection fails here; kept as a failed Fill would be.
-      _LastException = ex
-      Return New DOResult(New DataSet)
+      Return InternalProviderFailed(ex)
     End Try
     Return MyBase.InternalGetData(idbc, ida)
   End Function

@@ -165,9 +165,7 @@ Public Class SqlServerDB
             oleConn = New OleDbConnection(ConnectionString)
             oleDA = New OleDbDataAdapter(sql, oleConn)
         Catch ex As Exception When CatchExceptions
-            ' Mono has no OLE DB provider, so the connection fails here; kept as a failed Fill would be.
-            _LastException = ex
-            Return New DOResult(New DataSet)
+            Return InternalProviderFailed(ex)
         End Try
         Return InternalGetData(oleConn, oleDA)
 

@@ -137,6 +137,7 @@ Public Class MailCatcher
     Private _Message As String
 
     Public Sub New()
+        _Listener.Server.SetSocketOption(Net.Sockets.SocketOptionLevel.Socket, Net.Sockets.SocketOptionName.ReuseAddress, True)
         _Listener.Start()
         _Worker = New Thread(AddressOf Serve)
         _Worker.IsBackground = True

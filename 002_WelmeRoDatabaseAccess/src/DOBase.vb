@@ -185,9 +185,9 @@ Public MustInherit Class DOBase
 
   ''' <summary>
   ''' Runs all statements on one connection inside one transaction and commits only after the last
-  ''' one succeeds. A DataException or a provider's DbException rolls everything back and returns False. The connection is
-  ''' always closed. An empty array commits nothing and returns True. The transaction is created
-  ''' here, and because it is passed ByVal the caller's variable is never set.
+  ''' one succeeds. A DataException or a provider's DbException rolls everything back and returns
+  ''' False. The connection is always closed. An empty array commits nothing and returns True. The
+  ''' transaction is created here, and because it is passed ByVal the caller's variable is never set.
   ''' </summary>
   Protected Function InternalExecute(ByVal sqlString() As String, ByVal idbConnection As IDbConnection, ByVal idbCommand As IDbCommand, ByVal idbTransaction As IDbTransaction) As Boolean
     Dim i As Integer

@@ -1,3 +1,4 @@
+Imports System.Diagnostics
 Imports WelmeRo.Printing
 
 ''' <summary>
@@ -58,6 +59,24 @@ Public Class PrintTests
             SimpleTextReport.Page.BodyStartLine = Saved(1)
             SimpleTextReport.Page.BodyEndLine = Saved(2)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub PrintWithoutPreviewGoesToTheDefaultPrinter()
+        ' The default printer here is CUPS-PDF (.ci/run), which writes each job to ~/PDF.
+        Dim Output As String = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+        IO.Directory.CreateDirectory(Output)
+        Dim Before As Integer = IO.Directory.GetFiles(Output, "*.pdf").Length
+        Dim Report As New SimpleTextReport(Nothing, Nothing)
+        Dim Body As New SimpleTextReport.PageSection
+        Body.AddLine("SELECT 1")
+        Report.AddPage(Body, New SimpleTextReport.PageSection, Nothing)
+        Report.Print(False)
+        Dim Clock As Stopwatch = Stopwatch.StartNew
+        While IO.Directory.GetFiles(Output, "*.pdf").Length = Before AndAlso Clock.ElapsedMilliseconds < 30000
+            Threading.Thread.Sleep(200)
+        End While
+        Assert.Equal(Before + 1, IO.Directory.GetFiles(Output, "*.pdf").Length)
     End Sub
 
 End Class

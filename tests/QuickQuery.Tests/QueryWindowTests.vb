@@ -153,7 +153,7 @@ Public Class QueryWindowTests
     Public Sub StopQueryStopsARunningQuery()
         Using New AppRegistryScope
             Dim Window As fQueryWindow = OpenWindow(Sample.FreshSource())
-            Window.QueryText = "WITH RECURSIVE c(x) AS (SELECT 1 UNION ALL SELECT x + 1 FROM c WHERE x < 3000000) SELECT count(*) FROM c"
+            Window.QueryText = "WITH RECURSIVE c(x) AS (SELECT 1 UNION ALL SELECT x + 1 FROM c WHERE x < 30000000) SELECT count(*) FROM c"
             Kernel.MainForm.mnuTools_RunQuery.PerformClick()
             Sample.PumpUntil(Function() Window.lblStatus.Text = "Retrieving Data...")
             Kernel.MainForm.mnuTools_StopQuery.PerformClick()

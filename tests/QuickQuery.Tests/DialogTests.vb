@@ -6,18 +6,6 @@ Imports WelmeRo.Tools
 ''' </summary>
 Public Class DialogTests
 
-    Private Function OpenWindow() As fQueryWindow
-        Kernel.MainForm = New fmdiMain
-        Kernel.MainForm.Show()
-        Dim Source As OdbcDB = Sample.FreshSource()
-        Source.CatchExceptions = True
-        Dim Window As New fQueryWindow(Source, Sample.DSN)
-        Window.MdiParent = Kernel.MainForm
-        Window.Show()
-        Application.DoEvents()
-        Return Window
-    End Function
-
     Private Function TempScript() As String
         Return Path.Combine(Path.GetTempPath(), "quickquery-" & Guid.NewGuid.ToString("N") & ".sql")
     End Function
@@ -25,7 +13,7 @@ Public Class DialogTests
     <Fact>
     Public Sub SaveWithNoPathGoesThroughSaveAsAndOpenLoadsTheScript()
         Using New AppRegistryScope
-            Dim Window As fQueryWindow = OpenWindow()
+            Dim Window As fQueryWindow = Sample.OpenQueryWindow(Sample.FreshSource())
             Dim Script As String = TempScript()
             Window.QueryText = "SELECT Name FROM Customers"
             Dim SaveAs As New DialogAnswer("Save As", Script)
@@ -49,7 +37,7 @@ Public Class DialogTests
     <Fact>
     Public Sub ClosingAsksToSaveOnlyAfterAChange()
         Using New AppRegistryScope
-            Dim Window As fQueryWindow = OpenWindow()
+            Dim Window As fQueryWindow = Sample.OpenQueryWindow(Sample.FreshSource())
             Window.QueryText = "SELECT 1"
             Dim Prompt As New DialogAnswer("Quick Query II-" & Sample.DSN, DialogResult.Cancel)
             Kernel.MainForm.mnuFile_Close.PerformClick()
@@ -70,7 +58,7 @@ Public Class DialogTests
     <Fact>
     Public Sub FindSelectsTheNextMatchAndWrapsFromTheEnd()
         Using New AppRegistryScope
-            Dim Window As fQueryWindow = OpenWindow()
+            Dim Window As fQueryWindow = Sample.OpenQueryWindow(Sample.FreshSource())
             Window.QueryText = "SELECT Name FROM Customers WHERE Name LIKE 'C%'"
             Window.txtQuery.Select(Window.QueryText.Length, 0)
             Dim Finder As New fFind
@@ -90,7 +78,7 @@ Public Class DialogTests
     <Fact>
     Public Sub OptionsOkStoresTheSettingsAndOpenWindowsTakeThem()
         Using New AppRegistryScope
-            Dim Window As fQueryWindow = OpenWindow()
+            Dim Window As fQueryWindow = Sample.OpenQueryWindow(Sample.FreshSource())
             Registry.SetUserRegValue(Kernel.RegistryPath, "fQueryWindow.txtQuery.BackColor", Color.LightYellow.ToArgb)
             Registry.SetUserRegValue(Kernel.RegistryPath, "fQueryWindow.lvResults.Items.BackColor", Color.LightBlue.ToArgb)
             Dim Answer As New DialogAnswer("Options", Sub(dialog)
@@ -146,7 +134,7 @@ Public Class DialogTests
     <Fact>
     Public Sub WindowMenuArrangesTheWindowsAndCloseClosesTheActiveOne()
         Using New AppRegistryScope
-            Dim First As fQueryWindow = OpenWindow()
+            Dim First As fQueryWindow = Sample.OpenQueryWindow(Sample.FreshSource())
             Kernel.MainForm.mnuFile_NewWin.PerformClick()
             Application.DoEvents()
             Dim Second As fQueryWindow = Kernel.MainForm.ActiveMdiChild
@@ -177,7 +165,7 @@ Public Class DialogTests
     <Fact>
     Public Sub ClipboardCommandsCopyTheResultsAndEditTheQuery()
         Using New AppRegistryScope
-            Dim Window As fQueryWindow = OpenWindow()
+            Dim Window As fQueryWindow = Sample.OpenQueryWindow(Sample.FreshSource())
             Window.QueryText = "SELECT * FROM Customers WHERE Id = 2"
             Window.ExecuteCurrentQuery()
             Sample.PumpUntil(Function() Not Window.DSOThread.IsAlive)

@@ -72,12 +72,7 @@ Public Class ExportTests
     <Fact>
     Public Sub ExportIsRefusedWhenUnregistered()
         Using New AppRegistryScope
-            Kernel.MainForm = New fmdiMain
-            Kernel.MainForm.Show()
-            Dim Source As OdbcDB = Sample.FreshSource()
-            Dim Window As New fQueryWindow(Source, Sample.DSN)
-            Window.MdiParent = Kernel.MainForm
-            Window.Show()
+            Dim Window As fQueryWindow = Sample.OpenQueryWindow(Sample.FreshSource())
             Window.QueryText = "SELECT * FROM Customers"
             Dim Refusal As New DialogAnswer("Quick Query II", DialogResult.OK)
             Kernel.MainForm.mnuFile_Export.PerformClick()

@@ -26,8 +26,7 @@ Public Class OpenDatabaseTests
                                                                 Window = Kernel.MainForm.MdiChildren.Single()
                                                                 dialog.Close()
                                                             End Sub)
-            Kernel.MainForm = New fmdiMain
-            Kernel.MainForm.Show()
+            Sample.OpenMainWindow()
             Assert.Equal(14, Kernel.MainForm.tbMain.Buttons.IndexOf(Kernel.MainForm.tbMain_OpenDatabase))
             ClickButton(Kernel.MainForm.tbMain_OpenDatabase)
             Assert.True(Answer.WasShown())
@@ -61,8 +60,7 @@ Public Class OpenDatabaseTests
     <Fact>
     Public Sub AnOleDbQueryEndsInTheQueryErrorBox()
         Using New AppRegistryScope
-            Kernel.MainForm = New fmdiMain
-            Kernel.MainForm.Show()
+            Sample.OpenMainWindow()
             Dim Dialog As New fOpenDatabase
             Dialog.Show(Kernel.MainForm)
             Dialog.rbtnMsAccess.Checked = True

@@ -3,20 +3,6 @@
 ''' </summary>
 Public Class QueryWindowTests
 
-    Private Function OpenMain() As fmdiMain
-        Kernel.MainForm = New fmdiMain
-        Kernel.MainForm.Show()
-        Return Kernel.MainForm
-    End Function
-
-    Private Function OpenWindow(ByVal source As OdbcDB) As fQueryWindow
-        source.CatchExceptions = True
-        Dim Window As New fQueryWindow(source, Sample.DSN)
-        Window.MdiParent = OpenMain()
-        Window.Show()
-        Return Window
-    End Function
-
     Private Sub RunAndWait(ByVal window As fQueryWindow)
         Kernel.MainForm.mnuTools_RunQuery.PerformClick()
         Sample.PumpUntil(Function() Not window.DSOThread.IsAlive)
@@ -27,7 +13,7 @@ Public Class QueryWindowTests
     Public Sub ConnectOpensAQueryWindowAndKeepsTheCredentials()
         Using New AppRegistryScope
             Sample.FreshSource()
-            OpenMain()
+            Sample.OpenMainWindow()
             Dim Login As New fOpenDB
             Login.Show(Kernel.MainForm)
             Login.rbtnLocal.PerformClick()
@@ -58,7 +44,7 @@ Public Class QueryWindowTests
             WelmeRo.Tools.Registry.SetUserRegPath(ListPath)
             WelmeRo.Tools.Registry.SetUserRegValue(ListPath, "QuickQueryNoSuchDSN", "SQLite3")
             Try
-                OpenMain()
+                Sample.OpenMainWindow()
                 Dim Login As New fOpenDB
                 Login.Show(Kernel.MainForm)
                 Login.rbtnLocal.PerformClick()
@@ -96,7 +82,7 @@ Public Class QueryWindowTests
     <Fact>
     Public Sub RunQueryFillsTheGridWithTheFirstTenRowsWhenUnregistered()
         Using New AppRegistryScope
-            Dim Window As fQueryWindow = OpenWindow(Sample.FreshSource())
+            Dim Window As fQueryWindow = Sample.OpenQueryWindow(Sample.FreshSource())
             Window.QueryText = "SELECT * FROM Customers"
             RunAndWait(Window)
             Assert.Equal("25 Row(s) Returned", Window.lblRowCount.Text)
@@ -110,7 +96,7 @@ Public Class QueryWindowTests
     <Fact>
     Public Sub ASelectionRunsAlone()
         Using New AppRegistryScope
-            Dim Window As fQueryWindow = OpenWindow(Sample.FreshSource())
+            Dim Window As fQueryWindow = Sample.OpenQueryWindow(Sample.FreshSource())
             Window.QueryText = "SELECT * FROM Customers WHERE Id < 3 and this is not SQL"
             Window.txtQuery.Select(0, 36)
             RunAndWait(Window)
@@ -122,7 +108,7 @@ Public Class QueryWindowTests
     <Fact>
     Public Sub EmptyQueryIsRefused()
         Using New AppRegistryScope
-            Dim Window As fQueryWindow = OpenWindow(Sample.FreshSource())
+            Dim Window As fQueryWindow = Sample.OpenQueryWindow(Sample.FreshSource())
             Dim Box As New DialogAnswer("Quick Query II", DialogResult.OK)
             Window.ExecuteCurrentQuery()
             Assert.True(Box.WasShown())
@@ -135,7 +121,7 @@ Public Class QueryWindowTests
     <Fact>
     Public Sub FailingQueryShowsQueryErrorAndGoesBackToReady()
         Using New AppRegistryScope
-            Dim Window As fQueryWindow = OpenWindow(Sample.FreshSource())
+            Dim Window As fQueryWindow = Sample.OpenQueryWindow(Sample.FreshSource())
             Window.QueryText = "SELECT * FROM NoSuchTable"
             Dim StatusOnError As String = Nothing
             AddHandler Window.DSOThread.StatusChanged, Sub(status) If status = DSOThread.DSOThreadStatus.ErrorFound Then StatusOnError = Window.lblStatus.Text
@@ -152,7 +138,7 @@ Public Class QueryWindowTests
     <Fact>
     Public Sub StopQueryStopsARunningQuery()
         Using New AppRegistryScope
-            Dim Window As fQueryWindow = OpenWindow(Sample.FreshSource())
+            Dim Window As fQueryWindow = Sample.OpenQueryWindow(Sample.FreshSource())
             Window.QueryText = "WITH RECURSIVE c(x) AS (SELECT 1 UNION ALL SELECT x + 1 FROM c WHERE x < 30000000) SELECT count(*) FROM c"
             Kernel.MainForm.mnuTools_RunQuery.PerformClick()
             Sample.PumpUntil(Function() Window.lblStatus.Text = "Retrieving Data...")
@@ -169,7 +155,7 @@ Public Class QueryWindowTests
     <Fact>
     Public Sub NewWindowOpensASiblingOnTheSameSource()
         Using New AppRegistryScope
-            Dim Window As fQueryWindow = OpenWindow(Sample.FreshSource())
+            Dim Window As fQueryWindow = Sample.OpenQueryWindow(Sample.FreshSource())
             Window.QueryText = "SELECT Name FROM Customers"
             Kernel.MainForm.mnuFile_NewWin.PerformClick()
             Assert.Equal(2, Kernel.MainForm.MdiChildren.Length)

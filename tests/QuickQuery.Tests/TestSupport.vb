@@ -57,6 +57,27 @@ Public Module Sample
         Return New OdbcDB(DSN)
     End Function
 
+    ''' <summary>
+    ''' Makes the main window as Kernel.Main does and shows it.
+    ''' </summary>
+    Public Function OpenMainWindow() As fmdiMain
+        Kernel.MainForm = New fmdiMain
+        Kernel.MainForm.Show()
+        Return Kernel.MainForm
+    End Function
+
+    ''' <summary>
+    ''' Opens a query window on source inside a new main window, as fOpenDB does.
+    ''' </summary>
+    Public Function OpenQueryWindow(ByVal source As OdbcDB) As fQueryWindow
+        source.CatchExceptions = True
+        Dim Window As New fQueryWindow(source, DSN)
+        Window.MdiParent = OpenMainWindow()
+        Window.Show()
+        Application.DoEvents()
+        Return Window
+    End Function
+
     Public Sub PumpUntil(ByVal condition As Func(Of Boolean), Optional ByVal timeoutMs As Integer = 15000)
         Dim Clock As Stopwatch = Stopwatch.StartNew
         While Not condition() AndAlso Clock.ElapsedMilliseconds < timeoutMs

@@ -92,8 +92,10 @@ Public Class fOpenDatabase
         Next
 
         Dim MyDB As IDO = DirectCast(Activator.CreateInstance(_CurrentType, Parameters), IDO)
-        ' As in fOpenDB, a failing query is kept in LastException and shown as "Query Error".
+        ' As in fOpenDB, a failing query is kept in LastException and shown as "Query Error", and
+        ' the Options timeout is handed on.
         DirectCast(MyDB, DOBase).CatchExceptions = True
+        DirectCast(MyDB, DOBase).TimeOut = CInt(WelmeRo.Tools.Registry.GetUserRegValue(Kernel.RegistryPath, "TimeOut", 60))
         ' The first constructor argument is handed on to the query window as a String.
         Dim bla As New fQueryWindow(MyDB, CType(Parameters(0), String))
         ' Shown inside the main window, as fOpenDB does; this dialog stays open.

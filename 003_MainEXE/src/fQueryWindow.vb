@@ -30,6 +30,8 @@ Public Class fQueryWindow
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
+        ' Mono's TextBox has a ContextMenu of its own that wins over cmsQuery; .NET has none.
+        txtQuery.ContextMenu = Nothing
         _DSOThread = New DSOThread(dso, connectionName)
 
         ' initialize animation variables
@@ -222,6 +224,9 @@ Public Class fQueryWindow
         ' This font and ForeColor replace the ones set in step two and step three. The
         ' lvResults.Items keys therefore decide the grid's final font and text color.
         dgvResults.ForeColor = Color.FromArgb(CInt(WelmeRo.Tools.Registry.GetUserRegValue(Kernel.RegistryPath, "fQueryWindow.lvResults.Items.ForeColor", System.Drawing.SystemColors.ControlText.ToArgb)))
+        ' Mono's grid does not hand its Font and ForeColor on to the cells as .NET does.
+        dgvResults.DefaultCellStyle.Font = dgvResults.Font
+        dgvResults.DefaultCellStyle.ForeColor = dgvResults.ForeColor
     End Sub
 
     Private Sub cmdClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdClose.Click
@@ -373,8 +378,10 @@ Public Class fQueryWindow
                                         MessageBoxIcon.Question, _
                                         MessageBoxDefaultButton.Button3)
 
+                ' Yes saves as File > Save does; a cancelled save dialog keeps the window open.
                 Case DialogResult.Yes
-                    e.Cancel = True
+                    SaveSQLFile()
+                    e.Cancel = _PromptSave
 
                 Case DialogResult.Cancel
                     e.Cancel = True
@@ -545,20 +552,20 @@ Public Class fQueryWindow
         Dim SearchIndex As Integer
         Dim FoundAt As Integer
 
+        ' The search begins at the end of the selection, so Find Next passes the current match.
+        ' When that is the end of the text it begins at the start instead, so a find from the end
+        ' wraps to the top.
+        SearchIndex = txtQuery.SelectionStart + txtQuery.SelectionLength
         ' reset the selection start point if its at the end of the document
-        If txtQuery.SelectionStart = txtQuery.Text.Length Then txtQuery.SelectionStart = 0
-
-        ' The search begins at the caret. When the caret is at the end it begins at the start
-        ' instead, so a find from the end wraps to the top.
-        SearchIndex = txtQuery.SelectionStart
+        If SearchIndex = txtQuery.Text.Length Then SearchIndex = 0
 
         ' Case Insensitive find. Convert to lowercase before comparing
         If Not CaseSensitive Then
             ' Both sides are lowered so the comparison ignores case. The index found in the
             ' lowered copy is then used as a position in the original text.
-            FoundAt = txtQuery.Text.ToLower.IndexOf(Text.ToLower, txtQuery.SelectionStart)
+            FoundAt = txtQuery.Text.ToLower.IndexOf(Text.ToLower, SearchIndex)
         Else
-            FoundAt = txtQuery.Text.IndexOf(Text, txtQuery.SelectionStart)
+            FoundAt = txtQuery.Text.IndexOf(Text, SearchIndex)
         End If
 
         ' When nothing is found, the selection is left as it was and the function returns False,

@@ -45,11 +45,14 @@ Public Class DialogTests
             Assert.Equal("Do you want to save your changes?", Prompt.Message)
             Assert.False(Window.IsDisposed)
 
+            ' Yes saves through the save dialog and lets the close go on.
             Dim Script As String = TempScript()
+            Prompt = New DialogAnswer("Quick Query II-" & Sample.DSN, DialogResult.Yes)
             Dim SaveAs As New DialogAnswer("Save As", Script)
-            Kernel.MainForm.mnuFile_SaveAs.PerformClick()
-            Assert.True(SaveAs.WasShown())
             Kernel.MainForm.mnuFile_Close.PerformClick()
+            Assert.True(Prompt.WasShown())
+            Assert.True(SaveAs.WasShown())
+            Assert.Equal("SELECT 1", File.ReadAllText(Script))
             Assert.True(Window.IsDisposed)
             Kernel.MainForm.Dispose()
         End Using
@@ -59,17 +62,20 @@ Public Class DialogTests
     Public Sub FindSelectsTheNextMatchAndWrapsFromTheEnd()
         Using New AppRegistryScope
             Dim Window As fQueryWindow = Sample.OpenQueryWindow(Sample.FreshSource())
-            Window.QueryText = "SELECT Name FROM Customers WHERE Name LIKE 'C%'"
+            Window.QueryText = "SELECT Code FROM Regions WHERE Code = 'A' ORDER BY Code"
             Window.txtQuery.Select(Window.QueryText.Length, 0)
             Dim Finder As New fFind
             Finder.Show(Kernel.MainForm)
-            Finder.txtFind.Text = "NAME"
+            Finder.txtFind.Text = "code"
             Finder.cmdFind.PerformClick()
             Assert.Equal(7, Window.txtQuery.SelectionStart)
             Assert.Equal(4, Window.txtQuery.SelectionLength)
-            Window.txtQuery.Select(12, 0)
             Finder.cmdFind.PerformClick()
-            Assert.Equal(33, Window.txtQuery.SelectionStart)
+            Assert.Equal(31, Window.txtQuery.SelectionStart)
+            Finder.cmdFind.PerformClick()
+            Assert.Equal(51, Window.txtQuery.SelectionStart)
+            Finder.cmdFind.PerformClick()
+            Assert.Equal(7, Window.txtQuery.SelectionStart)
             Finder.Dispose()
             Kernel.MainForm.Dispose()
         End Using
@@ -81,6 +87,8 @@ Public Class DialogTests
             Dim Window As fQueryWindow = Sample.OpenQueryWindow(Sample.FreshSource())
             Registry.SetUserRegValue(Kernel.RegistryPath, "fQueryWindow.txtQuery.BackColor", Color.LightYellow.ToArgb)
             Registry.SetUserRegValue(Kernel.RegistryPath, "fQueryWindow.lvResults.Items.BackColor", Color.LightBlue.ToArgb)
+            Registry.SetUserRegValue(Kernel.RegistryPath, "fQueryWindow.lvResults.Items.ForeColor", Color.DarkRed.ToArgb)
+            Registry.SetUserRegValue(Kernel.RegistryPath, "fQueryWindow.lvResults.Items.Font.Size", 14)
             Dim Answer As New DialogAnswer("Options", Sub(dialog)
                                                           Dim Options As fOptions = dialog
                                                           Options.txtName.Text = "Ann Smith"
@@ -95,6 +103,8 @@ Public Class DialogTests
             Assert.Equal(30, CInt(Registry.GetUserRegValue(Kernel.RegistryPath, "TimeOut", 0)))
             Assert.Equal(Color.LightYellow.ToArgb, Window.txtQuery.BackColor.ToArgb)
             Assert.Equal(Color.LightBlue.ToArgb, Window.dgvResults.BackgroundColor.ToArgb)
+            Assert.Equal(Color.DarkRed.ToArgb, Window.dgvResults.DefaultCellStyle.ForeColor.ToArgb)
+            Assert.Equal(14.0F, Window.dgvResults.DefaultCellStyle.Font.Size)
             Kernel.MainForm.Dispose()
         End Using
     End Sub

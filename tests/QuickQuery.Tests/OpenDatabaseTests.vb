@@ -27,10 +27,12 @@ Public Class OpenDatabaseTests
                                                                 dialog.Close()
                                                             End Sub)
             Sample.OpenMainWindow()
+            WelmeRo.Tools.Registry.SetUserRegValue(Kernel.RegistryPath, "TimeOut", 30)
             Assert.Equal(14, Kernel.MainForm.tbMain.Buttons.IndexOf(Kernel.MainForm.tbMain_OpenDatabase))
             ClickButton(Kernel.MainForm.tbMain_OpenDatabase)
             Assert.True(Answer.WasShown())
             Assert.Same(Kernel.MainForm, Window.MdiParent)
+            Assert.Equal(30, DirectCast(Window.DSOThread.DSO, OdbcDB).TimeOut)
             Window.QueryText = "SELECT * FROM Regions"
             Window.ExecuteCurrentQuery()
             Sample.PumpUntil(Function() Not Window.DSOThread.IsAlive)

@@ -33,6 +33,28 @@ Public Class PrintTests
     End Sub
 
     <Fact>
+    Public Sub AnExactlyFullPageOrNoRowsPrintOnePage()
+        Dim Owner As New Form
+        Dim Source As OdbcDB = Sample.FreshSource()
+        Dim Printer As New Printing.QueryResultPrinter(Owner, Source)
+        Dim Preview As New DialogAnswer("PrintPreviewDialog", DialogResult.Cancel)
+        Printer.Print("WITH RECURSIVE c(x) AS (SELECT 1 UNION ALL SELECT x + 1 FROM c WHERE x < 58) SELECT x AS N FROM c")
+        Assert.True(Preview.WasShown())
+        Assert.Equal(1, Printer.PageCount)
+        Assert.Equal("58 ", Printer.LayOutPage(0)(68))
+
+        Printer = New Printing.QueryResultPrinter(Owner, Source)
+        Preview = New DialogAnswer("PrintPreviewDialog", DialogResult.Cancel)
+        Printer.Print("SELECT * FROM Customers WHERE Id < 0")
+        Assert.True(Preview.WasShown())
+        Assert.Equal(1, Printer.PageCount)
+        Dim Page() As String = Printer.LayOutPage(0)
+        Assert.Equal(6, Page.Length)
+        Assert.Equal("Id Name City ", Page(5))
+        Owner.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub ReportPlacesHeaderBodyAndFooterOnTheirLines()
         Dim Saved() As Integer = {SimpleTextReport.Page.HeaderEndLine, SimpleTextReport.Page.BodyStartLine, SimpleTextReport.Page.BodyEndLine}
         SimpleTextReport.Page.HeaderEndLine = 2

@@ -43,8 +43,10 @@ Public Class QueryResultPrinter
 
             ' CurrentRow carries over, so each page resumes after the last row printed. A page
             ' holds MaxLines + 1 rows because CurrentLine runs from 0 to MaxLines; with MaxLines
-            ' 57 the first page holds rows 0 to 57.
-            For CurrentRow = CurrentRow To _Result.RowCount
+            ' 57 the first page holds rows 0 to 57. Once CurrentRow has passed the last row the
+            ' report ends: a page that is exactly full is then the last one, and a result with no
+            ' rows gets one page with its header only.
+            For CurrentRow = CurrentRow To _Result.RowCount - 1
                 NewBodyPage.AddLine(CreateBodyLine(_Result, CurrentRow))
 
                 If CurrentLine = MaxLines Then
@@ -62,6 +64,7 @@ Public Class QueryResultPrinter
                     End If
                 End If
             Next
+            If CurrentRow >= _Result.RowCount Then PageCount = -1
             MyBase.AddPage(NewBodyPage, NewHeaderPage, Nothing)
         End While
 

@@ -227,6 +227,8 @@ Public Class fQueryWindow
         ' Mono's grid does not hand its Font and ForeColor on to the cells as .NET does.
         dgvResults.DefaultCellStyle.Font = dgvResults.Font
         dgvResults.DefaultCellStyle.ForeColor = dgvResults.ForeColor
+        ' Mono draws no text in a row shorter than the font, so rows take the font's height.
+        dgvResults.RowTemplate.Height = dgvResults.Font.Height + 9
     End Sub
 
     Private Sub cmdClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdClose.Click

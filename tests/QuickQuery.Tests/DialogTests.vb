@@ -105,6 +105,7 @@ Public Class DialogTests
             Assert.Equal(Color.LightBlue.ToArgb, Window.dgvResults.BackgroundColor.ToArgb)
             Assert.Equal(Color.DarkRed.ToArgb, Window.dgvResults.DefaultCellStyle.ForeColor.ToArgb)
             Assert.Equal(14.0F, Window.dgvResults.DefaultCellStyle.Font.Size)
+            Assert.True(Window.dgvResults.RowTemplate.Height > Window.dgvResults.Font.Height)
             Kernel.MainForm.Dispose()
         End Using
     End Sub

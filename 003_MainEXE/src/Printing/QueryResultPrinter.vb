@@ -57,11 +57,6 @@ Public Class QueryResultPrinter
                     Exit For
                 Else
                     CurrentLine += 1
-                    If CurrentRow >= _Result.RowCount - 1 Then
-                        PageCount = -1
-
-                        Exit For
-                    End If
                 End If
             Next
             If CurrentRow >= _Result.RowCount Then PageCount = -1

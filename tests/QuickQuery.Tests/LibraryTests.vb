@@ -31,11 +31,32 @@ Public Class LibraryTests
             Assert.Equal(New String() {"Driver"}, Registry.GetMachineRegKeyList(TestKey))
             Assert.Equal(1, Registry.GetMachineRegFolderList(TestKey).Length)
             Assert.False(Registry.CheckMachinePath(TestKey & "\Nowhere"))
+            Assert.Equal("none", ReadMachineValueAsNobody(TestKey & "\Nowhere"))
         Finally
             Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\QuickQueryTests", False)
             Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree("Software\QuickQueryTests", False)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' A user without rights to the machine hive reads a value under a missing path, in a csharp
+    ''' process of its own.
+    ''' </summary>
+    Private Function ReadMachineValueAsNobody(ByVal hivePath As String) As String
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), "quickquery-nobody-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Folder)
+        File.Copy(GetType(Registry).Assembly.Location, Path.Combine(Folder, "WelmeRo.dll"))
+        Dim Script As String = "Console.WriteLine(WelmeRo.Tools.Registry.GetMachineRegValue(@\""" & hivePath & "\"", \""Driver\"", \""none\""));"
+        Dim Info As New ProcessStartInfo("su", "nobody -s /bin/sh -c 'HOME=/tmp csharp -r:" & Folder & "/WelmeRo.dll -e """ & Script & """'")
+        Info.UseShellExecute = False
+        Info.RedirectStandardOutput = True
+        Info.RedirectStandardError = True
+        Using Reader As Process = Process.Start(Info)
+            Dim Output As String = Reader.StandardOutput.ReadToEnd() & Reader.StandardError.ReadToEnd()
+            Reader.WaitForExit()
+            Return Output.Trim()
+        End Using
+    End Function
 
     <Fact>
     Public Sub ArrayMergeAndResizeArray()
@@ -168,7 +189,9 @@ Public Class LibraryTests
     Public Sub SendAsEmailMailsTheReport()
         Using Mail As New MailCatcher
             Logger().SendAsEmail()
-            Dim Received As String = Mail.WaitForMessage(15000)
+            ' The mail has gone out when SendAsEmail returns, as a handler of a terminating
+            ' exception needs before the process ends.
+            Dim Received As String = Mail.WaitForMessage(0)
             Assert.NotNull(Received)
             Assert.Contains("ErrorReporting@errorreports.example", Received)
             Assert.Contains("Something broke.", Received)
@@ -203,12 +226,20 @@ Public Class LibraryTests
     Public Sub AnUnhandledExceptionShowsTheReportAndSendMailsIt()
         Using Mail As New MailCatcher
             Dim Report As String = Nothing
-            ThrowInTheMessageLoop(Sub(dialog)
-                                      Report = DirectCast(dialog.Controls("txtErrorReport"), TextBox).Text
-                                      DirectCast(dialog.Controls("cmdSend"), Button).PerformClick()
-                                  End Sub)
+            Dim Raised As Exception = Nothing
+            Dim Subscriber As ErrorHandling.ThreadExceptionRaisedEventHandler = Sub(sender, e) Raised = e.Exception
+            AddHandler ErrorHandling.ThreadExceptionRaised, Subscriber
+            Try
+                ThrowInTheMessageLoop(Sub(dialog)
+                                          Report = DirectCast(dialog.Controls("txtErrorReport"), TextBox).Text
+                                          DirectCast(dialog.Controls("cmdSend"), Button).PerformClick()
+                                      End Sub)
+            Finally
+                RemoveHandler ErrorHandling.ThreadExceptionRaised, Subscriber
+            End Try
             Assert.Contains("The query window broke.", Report)
             Assert.Contains("The query window broke.", Mail.WaitForMessage(15000))
+            Assert.Equal("The query window broke.", Raised.Message)
         End Using
     End Sub
 

@@ -212,8 +212,8 @@ Namespace ExceptionHandling
         <System.Security.Permissions.UIPermission(System.Security.Permissions.SecurityAction.Demand, Window:=System.Security.Permissions.UIPermissionWindow.SafeSubWindows)> _
         Private Shared Sub RaiseThreadException(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
             ' Runs on the UI thread that raised the exception, so ShowDialog is modal over the
-            ' application. The steps match RaiseGlobalException, but no event is raised
-            ' afterwards.
+            ' application. The steps match RaiseGlobalException, and ThreadExceptionRaised is
+            ' raised afterwards as GlobalExceptionRaised is there.
             Dim dialogError As New fErrorReport
             Dim thrownException As Exception
             Dim ep As New ErrorLogger
@@ -230,6 +230,7 @@ Namespace ExceptionHandling
             If dialogError.ShowDialog = Windows.Forms.DialogResult.OK Then
                 ep.SendAsEmail()
             End If
+            RaiseEvent ThreadExceptionRaised(sender, e)
         End Sub
 
 #End Region
@@ -463,10 +464,13 @@ Namespace ExceptionHandling
             msg.Subject = "Error Encountered in " & Application.ProductName & " - " & DateTime.Now.ToString
             msg.SubjectEncoding = System.Text.Encoding.UTF8
 
-            ' SendAsync returns before the message is sent. The client is local and no
-            ' SendCompleted handler is attached, so the token is never read and a failed send is
+            ' Send returns once the message is sent, so a report sent on the way down from a
+            ' terminating exception goes out before the process ends. As before, a failed send is
             ' not reported to the caller.
-            smtpc.SendAsync(msg, "WelmeRo - Message - " & Guid.NewGuid.ToString)
+            Try
+                smtpc.Send(msg)
+            Catch ex As System.Net.Mail.SmtpException
+            End Try
         End Sub
 
         ''' <summary>

@@ -141,9 +141,13 @@ Namespace Tools
         Public Shared Function GetMachineRegValue(ByVal HivePath As String, _
                         ByVal Key As String, ByVal DefaultValue As Object) As Object
             If Microsoft.Win32.Registry.LocalMachine.OpenSubKey(HivePath) Is Nothing Then
-                ' Creating a missing machine path needs administrative rights. Without them, even
-                ' a plain read of an absent path throws here.
-                Microsoft.Win32.Registry.LocalMachine.CreateSubKey(HivePath)
+                ' Creating a missing machine path needs administrative rights. Without them the
+                ' path stays absent and the default value is returned.
+                Try
+                    Microsoft.Win32.Registry.LocalMachine.CreateSubKey(HivePath)
+                Catch ex As Exception When TypeOf ex Is UnauthorizedAccessException OrElse TypeOf ex Is Security.SecurityException
+                    Return DefaultValue
+                End Try
             End If
             Return Microsoft.Win32.Registry.LocalMachine.OpenSubKey(HivePath).GetValue(Key, DefaultValue)
         End Function

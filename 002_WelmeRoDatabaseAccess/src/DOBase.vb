@@ -213,8 +213,8 @@ Public MustInherit Class DOBase
     Try
       Try
         For i = 0 To sqlString.Length - 1
-          If _ParseString Then sqlString(i).Replace("'", "''")
           idbCommand.CommandText = sqlString(i)
+          If _ParseString Then idbCommand.CommandText = sqlString(i).Replace("'", "''")
           idbCommand.ExecuteNonQuery()
         Next
         idbTransaction.Commit()
@@ -320,7 +320,8 @@ Public MustInherit Class DOBase
             If ds.Tables(0).Rows(i).Item(k) Is DBNull.Value Then
               sb.Append("")
             Else
-              sb.Append(ds.Tables(0).Rows(i).Item(k))
+              ' A double quote inside the field is doubled, so the field stays one field.
+              sb.Append(ds.Tables(0).Rows(i).Item(k).ToString.Replace(ControlChars.Quote, ControlChars.Quote & ControlChars.Quote))
             End If
             sb.Append(ControlChars.Quote)
             If k < ds.Tables(0).Columns.Count - 1 Then sb.Append(",")

@@ -43,7 +43,7 @@ Public Class OdbcDB
         _DSN = dsn
         _Username = userName
         _Password = password
-        ' Unspecified is the default. Only SqlServerDB passes the level on to a transaction.
+        ' Unspecified is the default. No class passes the level on to a transaction.
         _IsolationLevel = IsolationLevel.Unspecified
 
         ' prepare the connection string from the supplied parameters
@@ -144,6 +144,11 @@ Public Class OdbcDB
 
     ' prepares a new valid connection string for use in this class
     Private Sub ConnectionStringBuilder()
+        ' A file DSN keeps "FILEDSN=" and the path, with no credentials, as the constructor sets it.
+        If _FileDSN Then
+            ConnectionString = "FILEDSN=" & _DSN
+            Return
+        End If
         ' Credentials are appended only when they are non-blank after trimming. They are
         ' inserted untrimmed and unquoted, so a ';' inside a value would split the string.
         Dim sb As New StringBuilder()
@@ -229,13 +234,14 @@ Public Class OdbcDB
     ''' </summary>
     Public Shared Function CreateMSAccessDSN(ByVal dsn As String, ByVal fileName As String, ByVal dialogTitle As String, Optional ByVal ownerForm As Form = Nothing) As Boolean
 
-        Dim dialog As New OpenFileDialog()
-        dialog.Title = dialogTitle
-        dialog.Filter = "MS Access Databases (" & fileName & ")|" & fileName
-        dialog.CheckFileExists = True
-        Dim result As DialogResult = dialog.ShowDialog(ownerForm)
-        If result <> DialogResult.OK Then Return False
-        Return InternalCreateMSAccessDSN(dsn, dialog.FileName)
+        Using dialog As New OpenFileDialog()
+            dialog.Title = dialogTitle
+            dialog.Filter = "MS Access Databases (" & fileName & ")|" & fileName
+            dialog.CheckFileExists = True
+            Dim result As DialogResult = dialog.ShowDialog(ownerForm)
+            If result <> DialogResult.OK Then Return False
+            Return InternalCreateMSAccessDSN(dsn, dialog.FileName)
+        End Using
 
     End Function
 

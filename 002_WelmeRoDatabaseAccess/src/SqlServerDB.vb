@@ -141,11 +141,15 @@ Public Class SqlServerDB
 
         Dim dbc As New OleDbConnection(ConnectionString)
         Dim cmd As New OleDbCommand
-        ' IsolationLevel takes effect only through the transaction created here and handed to
-        ' InternalExecute.
-        Dim result As Boolean = InternalExecute(sql, dbc, cmd, dbc.BeginTransaction(_IsolationLevel))
-        dbc.Dispose()
-        cmd.Dispose()
+        ' No transaction is passed: InternalExecute opens the connection and begins its own, so
+        ' the IsolationLevel property has no effect here.
+        Dim result As Boolean
+        Try
+            result = InternalExecute(sql, dbc, cmd, Nothing)
+        Finally
+            dbc.Dispose()
+            cmd.Dispose()
+        End Try
         Return result
 
     End Function

@@ -77,6 +77,14 @@ Public Class DataAccessTests
 
         Source.Execute("UPDATE Statuses SET [Desc] = 'Shut' WHERE Code = 2")
         Assert.True(Statuses.IsDirty())
+
+        ' Another user adds a row, or takes the last one away.
+        Statuses.Refresh()
+        Source.Execute("INSERT INTO Statuses VALUES (9, 'Late')")
+        Assert.True(Statuses.IsDirty())
+        Statuses.Refresh()
+        Source.Execute("DELETE FROM Statuses WHERE Code = 9")
+        Assert.True(Statuses.IsDirty())
     End Sub
 
     <Fact>

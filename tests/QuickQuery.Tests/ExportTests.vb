@@ -67,6 +67,9 @@ Public Class ExportTests
         Assert.DoesNotContain("<xs:schema", File.ReadAllText(Xml))
         Assert.Contains("<Id>7</Id>", File.ReadAllText(Xml))
         Assert.ThrowsAny(Of Exception)(Function() Source.GetDataToCsv("SELECT * FROM NoSuchTable", Csv))
+        ' A double quote inside a field is doubled.
+        Assert.True(Source.GetDataToCsv("SELECT 'say ""hi""' AS Note, 2 AS Id", Csv))
+        Assert.Equal("""say """"hi"""""",""2""", File.ReadAllText(Csv).Trim())
     End Sub
 
     <Fact>

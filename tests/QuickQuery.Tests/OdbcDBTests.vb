@@ -33,6 +33,9 @@ Public Class OdbcDBTests
         Assert.True(Source.ConnectionValid())
         Dim Missing As New OdbcDB("QuickQueryNoSuchDSN", "user", "pw")
         Assert.Equal("DSN=QuickQueryNoSuchDSN;UID=user;PWD=pw", Missing.ConnectionString)
+        Dim FileSource As New OdbcDB("/tmp/sample.dsn", Nothing, Nothing, True)
+        FileSource.Password = "pw"
+        Assert.Equal("FILEDSN=/tmp/sample.dsn", FileSource.ConnectionString)
         Assert.False(Missing.ConnectionValid())
         Assert.Contains("IM002", Missing.LastException.Message)
     End Sub

@@ -119,7 +119,7 @@ Public Class StaticCodeDesc
     Public Overridable Sub Populate()
         Dim i As Integer
         Dim result As DOResult
-        result = _iDO.GetData("SELECT Desc,Code FROM " & _TableName & " ORDER BY Code")
+        result = _iDO.GetData("SELECT [Desc],Code FROM " & _TableName & " ORDER BY Code")
         Clear()
         If result.RowCount <> 0 Then
             For i = 0 To result.RowCount - 1
@@ -139,6 +139,8 @@ Public Class StaticCodeDesc
         Dim tmp As String
         Dim data As Array
         data = _iDO.GetData("SELECT TOP 1 Code FROM " & _TableName & " ORDER BY Code DESC").ToArray
+        ' An empty table gives no rows: the first code is 1, or "A" for text codes.
+        If data Is Nothing Then Return IIf(_IsNumeric, 1, "A")
         If _IsNumeric Then
             Return CInt(data.GetValue(0, 0)) + 1
         Else
@@ -158,7 +160,7 @@ Public Class StaticCodeDesc
 
     Public Function GetCode(ByVal description As String) As Object
         Dim data As Array
-        data = _iDO.GetData("SELECT Code FROM " & _TableName & " WHERE Desc = " & "'" & EscapeText(description) & "'").ToArray
+        data = _iDO.GetData("SELECT Code FROM " & _TableName & " WHERE [Desc] = " & "'" & EscapeText(description) & "'").ToArray
         ' When several rows share the description, the first row's code is returned.
         If data Is Nothing Then Return Nothing
         Return data.GetValue(0, 0)
@@ -166,13 +168,13 @@ Public Class StaticCodeDesc
 
     Public Function GetDescription(ByVal code As String) As String
         Dim data As Array
-        data = _iDO.GetData("SELECT Desc FROM " & _TableName & " WHERE Code = " & "'" & EscapeText(code) & "'").ToArray
+        data = _iDO.GetData("SELECT [Desc] FROM " & _TableName & " WHERE Code = " & "'" & EscapeText(code) & "'").ToArray
         If data Is Nothing Then Return Nothing
         Return data.GetValue(0, 0)
     End Function
     Public Function GetDescription(ByVal code As Integer) As String
         Dim data As Array
-        data = _iDO.GetData("SELECT Desc FROM " & _TableName & " WHERE Code = " & code).ToArray
+        data = _iDO.GetData("SELECT [Desc] FROM " & _TableName & " WHERE Code = " & code).ToArray
         If data Is Nothing Then Return Nothing
         Return data.GetValue(0, 0)
     End Function
@@ -199,17 +201,19 @@ Public Class StaticCodeDesc
     End Sub
 
     Public Function GetArray() As Array
-        Return _iDO.GetData("SELECT Desc,Code FROM " & _TableName & " ORDER BY Code").ToArray
+        Return _iDO.GetData("SELECT [Desc],Code FROM " & _TableName & " ORDER BY Code").ToArray
     End Function
 
     ''' <summary>
-    ''' Compares the cached list with the table row by row. Here the array is indexed (column, row).
-    ''' The first code or description mismatch returns True, otherwise the default False.
+    ''' Compares the cached list with the table: first the row counts, then row by row. Here the
+    ''' array is indexed (column, row). The first mismatch returns True, otherwise the default False.
     ''' </summary>
     Public Function IsDirty() As Boolean
         Dim code As CodeDesc
         Dim i As Integer
-        Dim data As Array = _iDO.GetData("SELECT Desc,Code FROM " & _TableName & " ORDER BY Code").ToArray
+        Dim data As Array = _iDO.GetData("SELECT [Desc],Code FROM " & _TableName & " ORDER BY Code").ToArray
+        ' A table with more or fewer rows than the list is dirty before any row is compared.
+        If Count <> If(data Is Nothing, 0, data.GetLength(1)) Then Return True
         If Not data Is Nothing Then
             For i = 0 To data.GetUpperBound(1)
                 code = CType(List(i), CodeDesc)

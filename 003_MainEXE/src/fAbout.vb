@@ -67,6 +67,8 @@ Public Class fAbout
         ' warning at 248. These coordinates are fixed and do not follow layout changes.
         e.Graphics.DrawLine(penMidGray, 8, 240, 456, 240)
         e.Graphics.DrawLine(penLightGray, 8, 241, 456, 241)
+        penMidGray.Dispose()
+        penLightGray.Dispose()
 
     End Sub
 
@@ -86,6 +88,7 @@ Public Class fAbout
         ' write the string with desired brush, font at desired location 
         e.Graphics.DrawString(lblAPPName.Text, lblAPPName.Font, piece, _
              lblAPPName.Width / 4, 0)
+        piece.Dispose()
 
     End Sub
 #End Region

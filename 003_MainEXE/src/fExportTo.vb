@@ -53,6 +53,7 @@ Friend Class fExportTo
 		  End If
 
 		  ' Closes whether a file was chosen or the save dialog was cancelled.
+		  saveFilter.Dispose()
 		  Me.Close()
 	 End Sub
 End Class

@@ -78,8 +78,9 @@ Partial Public Class fOpenDB
     End Sub
 
     Private Sub cmdConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdConnect.Click
-        ' SelectedIndex is used as an index into _DSNList.
-        Dim m_DO As OdbcDB = New OdbcDB(_DSNList(Me.cboDataSource.SelectedIndex), Me.txtUserName.Text, Me.txtPassword.Text)
+        ' SelectedIndex is used as an index into _DSNList; a name typed into the box selects none
+        ' and is used as it is.
+        Dim m_DO As OdbcDB = New OdbcDB(If(Me.cboDataSource.SelectedIndex = -1, Me.cboDataSource.Text, _DSNList(Me.cboDataSource.SelectedIndex)), Me.txtUserName.Text, Me.txtPassword.Text)
         If Not m_DO.ConnectionValid Then
             MessageBox.Show("Could Not Connect." & Convert.ToChar(10) & Convert.ToChar(10) & _
             "Error Returned From Server Was:" & Convert.ToChar(10) & _

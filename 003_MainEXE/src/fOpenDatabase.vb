@@ -37,6 +37,9 @@ Public Class fOpenDatabase
         Dim verticalSpacing As Integer = 20
         _CurrentType = currentType
         Dim Constructors() As Reflection.ConstructorInfo = _CurrentType.GetConstructors
+        For Each OldControl As Control In GroupBox2.Controls.Cast(Of Control).ToArray
+            OldControl.Dispose()
+        Next
         GroupBox2.Controls.Clear()
 
         ' Fields come from the parameters of the last constructor in the array; cmdOpen reads the

@@ -101,11 +101,9 @@ Public Class fOptions
         ' NumericUpDown throws for a value outside its range, 0 to 999 as designed. This is
         ' outside the Try, so Load fails on such a value.
         nudTimeOut.Value = CDec(WelmeRo.Tools.Registry.GetUserRegValue(strRegistryPath, "TimeOut", 60))
-        ' Only 0 is acted on. Any other stored value leaves the option in its designer state,
-        ' which is checked.
-        If CInt(WelmeRo.Tools.Registry.GetUserRegValue(strRegistryPath, "SnapAssistantDirection", 0)) = 0 Then
-            optDoNotSnap.Checked = True
-        End If
+        ' Only 0 checks the option. Any other stored value unchecks it, so SetRegInfo leaves that
+        ' direction as it was.
+        optDoNotSnap.Checked = (CInt(WelmeRo.Tools.Registry.GetUserRegValue(strRegistryPath, "SnapAssistantDirection", 0)) = 0)
     End Sub
 
     Public Sub SetRegInfo()
@@ -196,6 +194,7 @@ Public Class fOptions
         Dim FontDialog1 As New FontDialog
         Do
             FontDialog1.Font = InTextInformation.Font
+            FontDialog1.Color = InTextInformation.ForeColor
             FontDialog1.ShowColor = True
 
             Try

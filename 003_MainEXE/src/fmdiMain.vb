@@ -35,6 +35,8 @@ Public Class fmdiMain
     ''' restored.
     ''' </summary>
     Private Sub SaveRegInfo()
+        ' A minimized window is restored first, so the bounds saved are the ones it opens with.
+        If Me.WindowState = FormWindowState.Minimized Then Me.WindowState = FormWindowState.Normal
         WelmeRo.Tools.Registry.SetUserRegValue(Kernel.RegistryPath, "fmdiMain.Top", Me.Top)
         WelmeRo.Tools.Registry.SetUserRegValue(Kernel.RegistryPath, "fmdiMain.Left", Me.Left)
         WelmeRo.Tools.Registry.SetUserRegValue(Kernel.RegistryPath, "fmdiMain.Width", Me.Width)
@@ -150,6 +152,8 @@ Public Class fmdiMain
         ' reaches this form.
         AddHandler fOptions.Changed, AddressOf _OptionsChanged_Event
         fOptions.ShowDialog(Me)
+        RemoveHandler fOptions.Changed, AddressOf _OptionsChanged_Event
+        fOptions.Dispose()
     End Sub
 
     Private Sub mnuHelp_About_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelp_About.Click

@@ -64,8 +64,9 @@ Public Class DialogTests
             Dim Window As fQueryWindow = Sample.OpenQueryWindow(Sample.FreshSource())
             Window.QueryText = "SELECT Code FROM Regions WHERE Code = 'A' ORDER BY Code"
             Window.txtQuery.Select(Window.QueryText.Length, 0)
-            Dim Finder As New fFind
-            Finder.Show(Kernel.MainForm)
+            Assert.True(Kernel.MainForm.tbMain.Buttons(13).Enabled)
+            Sample.ClickButton(Kernel.MainForm.tbMain.Buttons(13))
+            Dim Finder As fFind = Application.OpenForms.OfType(Of fFind).Single()
             Finder.txtFind.Text = "code"
             Finder.cmdFind.PerformClick()
             Assert.Equal(7, Window.txtQuery.SelectionStart)
@@ -89,11 +90,16 @@ Public Class DialogTests
             Registry.SetUserRegValue(Kernel.RegistryPath, "fQueryWindow.lvResults.Items.BackColor", Color.LightBlue.ToArgb)
             Registry.SetUserRegValue(Kernel.RegistryPath, "fQueryWindow.lvResults.Items.ForeColor", Color.DarkRed.ToArgb)
             Registry.SetUserRegValue(Kernel.RegistryPath, "fQueryWindow.lvResults.Items.Font.Size", 14)
+            Registry.SetUserRegValue(Kernel.RegistryPath, "SnapAssistantDirection", 2)
             Dim Answer As New DialogAnswer("Options", Sub(dialog)
                                                           Dim Options As fOptions = dialog
                                                           Options.txtName.Text = "Ann Smith"
                                                           Options.txtCompany.Text = "Smith Ltd"
                                                           Options.nudTimeOut.Value = 30
+                                                          ' OK in the column font dialog keeps the stored colour.
+                                                          Dim FontAnswer As New DialogAnswer("Font", Sub(fonts) fonts.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick())
+                                                          Options.cmdlvcolFont.PerformClick()
+                                                          Assert.True(FontAnswer.WasShown())
                                                           Options.cmdOK.PerformClick()
                                                       End Sub)
             Kernel.MainForm.mnuTools_Options.PerformClick()
@@ -101,6 +107,7 @@ Public Class DialogTests
             Assert.Equal("Ann Smith", Registry.GetUserRegValue(Kernel.RegistryPath, "Name", ""))
             Assert.Equal("Smith Ltd", Registry.GetUserRegValue(Kernel.RegistryPath, "Company", ""))
             Assert.Equal(30, CInt(Registry.GetUserRegValue(Kernel.RegistryPath, "TimeOut", 0)))
+            Assert.Equal(2, Registry.GetUserRegValue(Kernel.RegistryPath, "SnapAssistantDirection", 0))
             Assert.Equal(Color.LightYellow.ToArgb, Window.txtQuery.BackColor.ToArgb)
             Assert.Equal(Color.LightBlue.ToArgb, Window.dgvResults.BackgroundColor.ToArgb)
             Assert.Equal(Color.DarkRed.ToArgb, Window.dgvResults.DefaultCellStyle.ForeColor.ToArgb)

@@ -4,13 +4,6 @@
 ''' </summary>
 Public Class OpenDatabaseTests
 
-    ''' <summary>
-    ''' Clicks a toolbar button as the mouse does, through the toolbar's own ButtonClick event.
-    ''' </summary>
-    Private Sub ClickButton(ByVal button As ToolBarButton)
-        GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(button.Parent, New Object() {New ToolBarButtonClickEventArgs(button)})
-    End Sub
-
     Private Sub Open(ByVal dialog As fOpenDatabase, ByVal field As String, ByVal value As String)
         dialog.GroupBox2.Controls("txt" & field).Text = value
         dialog.cmdOpen.PerformClick()
@@ -29,7 +22,7 @@ Public Class OpenDatabaseTests
             Sample.OpenMainWindow()
             WelmeRo.Tools.Registry.SetUserRegValue(Kernel.RegistryPath, "TimeOut", 30)
             Assert.Equal(14, Kernel.MainForm.tbMain.Buttons.IndexOf(Kernel.MainForm.tbMain_OpenDatabase))
-            ClickButton(Kernel.MainForm.tbMain_OpenDatabase)
+            Sample.ClickButton(Kernel.MainForm.tbMain_OpenDatabase)
             Assert.True(Answer.WasShown())
             Assert.Same(Kernel.MainForm, Window.MdiParent)
             Assert.Equal(30, DirectCast(Window.DSOThread.DSO, OdbcDB).TimeOut)

@@ -55,6 +55,14 @@ Public Class QueryWindowTests
                 Assert.StartsWith("Could Not Connect.", Box.Message)
                 Assert.Contains("IM002", Box.Message)
                 Assert.Empty(Kernel.MainForm.MdiChildren)
+
+                ' A name typed into the box, not one of the list's.
+                Login.cboDataSource.SelectedIndex = -1
+                Login.cboDataSource.Text = "QuickQueryTypedDSN"
+                Box = New DialogAnswer("Quick Query II", DialogResult.OK)
+                Login.cmdConnect.PerformClick()
+                Assert.True(Box.WasShown())
+                Assert.Contains("IM002", Box.Message)
                 Login.Dispose()
                 Kernel.MainForm.Dispose()
             Finally

@@ -78,6 +78,13 @@ Public Module Sample
         Return Window
     End Function
 
+    ''' <summary>
+    ''' Clicks a toolbar button as the mouse does, through the toolbar's own ButtonClick event.
+    ''' </summary>
+    Public Sub ClickButton(ByVal button As ToolBarButton)
+        GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(button.Parent, New Object() {New ToolBarButtonClickEventArgs(button)})
+    End Sub
+
     Public Sub PumpUntil(ByVal condition As Func(Of Boolean), Optional ByVal timeoutMs As Integer = 15000)
         Dim Clock As Stopwatch = Stopwatch.StartNew
         While Not condition() AndAlso Clock.ElapsedMilliseconds < timeoutMs

@@ -171,6 +171,7 @@ Namespace ExceptionHandling
             If dialogError.ShowDialog = Windows.Forms.DialogResult.OK Then
                 ep.SendAsEmail()
             End If
+            dialogError.Dispose()
             ' Raised after the dialog closes, with the original sender and args. Subscribers get
             ' it whether or not the report was sent.
             RaiseEvent GlobalExceptionRaised(sender, e)
@@ -230,6 +231,7 @@ Namespace ExceptionHandling
             If dialogError.ShowDialog = Windows.Forms.DialogResult.OK Then
                 ep.SendAsEmail()
             End If
+            dialogError.Dispose()
             RaiseEvent ThreadExceptionRaised(sender, e)
         End Sub
 
@@ -471,6 +473,8 @@ Namespace ExceptionHandling
                 smtpc.Send(msg)
             Catch ex As System.Net.Mail.SmtpException
             End Try
+            msg.Dispose()
+            smtpc.Dispose()
         End Sub
 
         ''' <summary>

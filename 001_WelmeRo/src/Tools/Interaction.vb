@@ -121,7 +121,13 @@ Namespace Tools
             Dim strProcessName As String = IO.Path.GetFileNameWithoutExtension(strModule)
             ' The count includes the process being tested, so True means at least one other
             ' process of that name exists.
-            If Diagnostics.Process.GetProcessesByName(strProcessName).Length > 1 Then
+            Dim Matching() As Diagnostics.Process = Diagnostics.Process.GetProcessesByName(strProcessName)
+            For Each Found As Diagnostics.Process In Matching
+                Found.Dispose()
+            Next
+            ' Only the process fetched here is released; one handed in stays the caller's.
+            If process Is Nothing Then oProcess.Dispose()
+            If Matching.Length > 1 Then
                 Return True
             Else
                 Return False

@@ -31,13 +31,15 @@ Namespace Tools
         ''' <param name="HivePath">Path from root to this key.</param>
         ''' <returns>True if key path exists at the user level, False if it does not.</returns>
         Public Shared Function CheckUserPath(ByVal HivePath As String) As Boolean
-            ' Opens read-only and keeps no handle. Nothing means the path is absent, while missing
-            ' read permission throws instead of returning False.
-            If Microsoft.Win32.Registry.CurrentUser.OpenSubKey(HivePath) Is Nothing Then
-                Return False
-            Else
-                Return True
-            End If
+            ' Opens read-only and closes the key again. Nothing means the path is absent, while
+            ' missing read permission throws instead of returning False.
+            Using Found As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(HivePath)
+                If Found Is Nothing Then
+                    Return False
+                Else
+                    Return True
+                End If
+            End Using
         End Function
 
         ''' <summary>
@@ -52,13 +54,16 @@ Namespace Tools
                         ByVal Key As String, ByVal DefaultValue As Object) As Object
             ' A read has a side effect: if the path is absent, it is created empty, so later
             ' CheckUserPath calls return True.
-            If Microsoft.Win32.Registry.CurrentUser.OpenSubKey(HivePath) Is Nothing Then
-                Microsoft.Win32.Registry.CurrentUser.CreateSubKey(HivePath)
+            Dim Found As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(HivePath)
+            If Found Is Nothing Then
+                Found = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(HivePath)
             End If
             ' Returns DefaultValue when the value name is absent. Otherwise the type follows the
             ' registry kind: a DWORD comes back as Integer, a string as String, and a multi-string
-            ' as String().
-            Return Microsoft.Win32.Registry.CurrentUser.OpenSubKey(HivePath).GetValue(Key, DefaultValue)
+            ' as String(). The key is closed again.
+            Using Found
+                Return Found.GetValue(Key, DefaultValue)
+            End Using
         End Function
 
         ''' <summary>
@@ -68,10 +73,12 @@ Namespace Tools
         ''' <returns>String Array if there are keys present in that path, Otherwise null</returns>
         ''' <remarks>Seeing a null value indicates the key path is empty. On the other hand, seeing a key with subkeys simply returns the subkeys of THAT key -- for simplicity.</remarks>
         Public Shared Function GetUserRegKeyList(ByVal HivePath As String) As String()
-            If Microsoft.Win32.Registry.CurrentUser.OpenSubKey(HivePath) Is Nothing Then Return Nothing
-            ' Returns value names, not subkeys. Nothing means only that the path is missing; an
-            ' existing key with no values gives an empty array.
-            Return Microsoft.Win32.Registry.CurrentUser.OpenSubKey(HivePath).GetValueNames
+            Using Found As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(HivePath)
+                If Found Is Nothing Then Return Nothing
+                ' Returns value names, not subkeys. Nothing means only that the path is missing; an
+                ' existing key with no values gives an empty array.
+                Return Found.GetValueNames
+            End Using
         End Function
 
         ''' <summary>
@@ -81,10 +88,12 @@ Namespace Tools
         ''' <returns>String Array if there are keys present in that path, Otherwise null</returns>
         ''' <remarks>Seeing a null value array indicates the key path is empty. On the other hand, seeing a folder with subfolders simply returns the subkey folders of THAT folder -- for simplicity.</remarks>
         Public Shared Function GetUserRegFolderList(ByVal HivePath As String) As String()
-            If Microsoft.Win32.Registry.CurrentUser.OpenSubKey(HivePath) Is Nothing Then Return Nothing
-            ' Returns subkey names. As above, an existing key with no subkeys gives an empty
-            ' array, not Nothing.
-            Return Microsoft.Win32.Registry.CurrentUser.OpenSubKey(HivePath).GetSubKeyNames
+            Using Found As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(HivePath)
+                If Found Is Nothing Then Return Nothing
+                ' Returns subkey names. As above, an existing key with no subkeys gives an empty
+                ' array, not Nothing.
+                Return Found.GetSubKeyNames
+            End Using
         End Function
 
         ''' <summary>
@@ -100,8 +109,10 @@ Namespace Tools
             ' OpenSubKey returns Nothing for a missing path, and the call then throws
             ' NullReferenceException, so SetUserRegPath must run first. SetValue picks the kind
             ' from the runtime type: Integer becomes DWORD, String becomes a string, and other
-            ' types are stored as their ToString text.
-            Microsoft.Win32.Registry.CurrentUser.OpenSubKey(HivePath, True).SetValue(Key, Value)
+            ' types are stored as their ToString text. Closing the key writes the value out.
+            Using Found As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(HivePath, True)
+                Found.SetValue(Key, Value)
+            End Using
         End Sub
 #End Region
 
@@ -123,11 +134,13 @@ Namespace Tools
         ''' <returns>True if key path exists at the machine level, False if it does not.</returns>
         Public Shared Function CheckMachinePath(ByVal HivePath As String) As Boolean
             ' Same rules as CheckUserPath, against HKEY_LOCAL_MACHINE and its redirected view.
-            If Microsoft.Win32.Registry.LocalMachine.OpenSubKey(HivePath) Is Nothing Then
-                Return False
-            Else
-                Return True
-            End If
+            Using Found As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(HivePath)
+                If Found Is Nothing Then
+                    Return False
+                Else
+                    Return True
+                End If
+            End Using
         End Function
 
         ''' <summary>
@@ -159,9 +172,11 @@ Namespace Tools
         ''' <returns>String Array if there are keys present in that path, Otherwise null</returns>
         ''' <remarks>Seeing a null indicates the key path is empty. On the other hand, seeing a key with subkeys simply returns the subkeys of THAT key -- for simplicity.</remarks>
         Public Shared Function GetMachineRegKeyList(ByVal HivePath As String) As String()
-            If Microsoft.Win32.Registry.LocalMachine.OpenSubKey(HivePath) Is Nothing Then Return Nothing
-            ' Value names only. An empty array means the key exists but has no values.
-            Return Microsoft.Win32.Registry.LocalMachine.OpenSubKey(HivePath).GetValueNames
+            Using Found As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(HivePath)
+                If Found Is Nothing Then Return Nothing
+                ' Value names only. An empty array means the key exists but has no values.
+                Return Found.GetValueNames
+            End Using
         End Function
 
         ''' <summary>
@@ -171,9 +186,11 @@ Namespace Tools
         ''' <returns>String Array if there are keys present in that path, Otherwise null</returns>
         ''' <remarks>Seeing a null value array indicates the key path is empty. On the other hand, seeing a folder with subfolders simply returns the subkey folders of THAT folder -- for simplicity.</remarks>
         Public Shared Function GetMachineRegFolderList(ByVal HivePath As String) As String()
-            If Microsoft.Win32.Registry.LocalMachine.OpenSubKey(HivePath) Is Nothing Then Return Nothing
-            ' Subkey names only. An empty array means the key exists but has no subkeys.
-            Return Microsoft.Win32.Registry.LocalMachine.OpenSubKey(HivePath).GetSubKeyNames
+            Using Found As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(HivePath)
+                If Found Is Nothing Then Return Nothing
+                ' Subkey names only. An empty array means the key exists but has no subkeys.
+                Return Found.GetSubKeyNames
+            End Using
         End Function
 
         ''' <summary>
@@ -187,8 +204,10 @@ Namespace Tools
         Public Shared Sub SetMachineRegValue(ByVal HivePath As String, _
                    ByVal Key As String, ByVal Value As Object)
             ' Needs an existing path and write rights to it. The type rules of SetUserRegValue
-            ' apply.
-            Microsoft.Win32.Registry.LocalMachine.OpenSubKey(HivePath, True).SetValue(Key, Value)
+            ' apply. Closing the key writes the value out.
+            Using Found As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(HivePath, True)
+                Found.SetValue(Key, Value)
+            End Using
         End Sub
 #End Region
 

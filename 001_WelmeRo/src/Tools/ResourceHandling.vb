@@ -75,6 +75,7 @@ Namespace Tools
             ' resource over Integer.MaxValue bytes.
             Dim b() As Byte = CType(Array.CreateInstance(GetType(Byte), CInt(s.Length)), Byte())
             s.Read(b, 0, CInt(s.Length))
+            s.Close()
             Return b
         End Function
 

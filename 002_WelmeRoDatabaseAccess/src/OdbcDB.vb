@@ -320,13 +320,13 @@ Public Class OdbcDB
     ''' </summary>
     Public Shared Function GetDSNList(ByVal local As Boolean, ByVal system As Boolean) As String()
 
-        Dim localCkl(), masterCkl() As String
-        If system = True Then masterCkl = Registry.GetMachineRegKeyList(_ODBCRegPath & "ODBC Data Sources")
-        If local = True Then localCkl = Registry.GetUserRegKeyList(_ODBCRegPath & "ODBC Data Sources")
-        If masterCkl Is Nothing Then Return localCkl
-        If localCkl Is Nothing Then Return masterCkl
+        Dim localList(), systemList() As String
+        If system = True Then systemList = Registry.GetMachineRegKeyList(_ODBCRegPath & "ODBC Data Sources")
+        If local = True Then localList = Registry.GetUserRegKeyList(_ODBCRegPath & "ODBC Data Sources")
+        If systemList Is Nothing Then Return localList
+        If localList Is Nothing Then Return systemList
         ' Only reached when both lists were requested and both were found.
-        Return Interaction.ArrayMerge(localCkl, masterCkl)
+        Return Interaction.ArrayMerge(localList, systemList)
         
     End Function
 

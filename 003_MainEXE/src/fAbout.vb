@@ -83,12 +83,12 @@ Public Class fAbout
 
     Private Sub lblAPPName_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles lblAPPName.Paint
         ' Draws at a quarter of the width, e.g. 304 / 4 = 76.
-        Dim piece As New SolidBrush(Color.Blue)
+        Dim blueBrush As New SolidBrush(Color.Blue)
 
         ' write the string with desired brush, font at desired location 
-        e.Graphics.DrawString(lblAPPName.Text, lblAPPName.Font, piece, _
+        e.Graphics.DrawString(lblAPPName.Text, lblAPPName.Font, blueBrush, _
              lblAPPName.Width / 4, 0)
-        piece.Dispose()
+        blueBrush.Dispose()
 
     End Sub
 #End Region

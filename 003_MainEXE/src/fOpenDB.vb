@@ -53,7 +53,7 @@ Partial Public Class fOpenDB
     ''' Restore the remembered radio choice first, because the refresh reads the radio buttons to
     ''' decide which data sources to list.
     ''' </summary>
-    Private Sub fOpenDS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub fOpenDB_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         GetRegInfo()
         cboDataSourceRefresh()
     End Sub
@@ -61,7 +61,7 @@ Partial Public Class fOpenDB
     ''' This runs on every close, after Cancel or a successful connect alike, so the last radio
     ''' choice is always saved.
     ''' </summary>
-    Private Sub fOpenDSN_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub fOpenDB_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         SetRegInfo()
     End Sub
 
@@ -80,19 +80,19 @@ Partial Public Class fOpenDB
     Private Sub cmdConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdConnect.Click
         ' SelectedIndex is used as an index into _DSNList; a name typed into the box selects none
         ' and is used as it is.
-        Dim m_DO As OdbcDB = New OdbcDB(If(Me.cboDataSource.SelectedIndex = -1, Me.cboDataSource.Text, _DSNList(Me.cboDataSource.SelectedIndex)), Me.txtUserName.Text, Me.txtPassword.Text)
-        If Not m_DO.ConnectionValid Then
+        Dim Database As OdbcDB = New OdbcDB(If(Me.cboDataSource.SelectedIndex = -1, Me.cboDataSource.Text, _DSNList(Me.cboDataSource.SelectedIndex)), Me.txtUserName.Text, Me.txtPassword.Text)
+        If Not Database.ConnectionValid Then
             MessageBox.Show("Could Not Connect." & Convert.ToChar(10) & Convert.ToChar(10) & _
             "Error Returned From Server Was:" & Convert.ToChar(10) & _
-            m_DO.LastException.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Database.LastException.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
-            m_DO.CatchExceptions = True
-            m_DO.UserName = IIf(Me.txtUserName.Text = "", Nothing, Me.txtUserName.Text)
-            m_DO.Password = IIf(Me.txtPassword.Text = "", Nothing, Me.txtPassword.Text)
-            m_DO.TimeOut = CInt(WelmeRo.Tools.Registry.GetUserRegValue(Kernel.RegistryPath, "TimeOut", 60))
-            Dim m_Window As fQueryWindow = New fQueryWindow(m_DO, m_DO.DSN)
-            m_Window.MdiParent = Kernel.MainForm
-            m_Window.Show()
+            Database.CatchExceptions = True
+            Database.UserName = IIf(Me.txtUserName.Text = "", Nothing, Me.txtUserName.Text)
+            Database.Password = IIf(Me.txtPassword.Text = "", Nothing, Me.txtPassword.Text)
+            Database.TimeOut = CInt(WelmeRo.Tools.Registry.GetUserRegValue(Kernel.RegistryPath, "TimeOut", 60))
+            Dim Window As fQueryWindow = New fQueryWindow(Database, Database.DSN)
+            Window.MdiParent = Kernel.MainForm
+            Window.Show()
             Me.Close()
         End If
     End Sub

@@ -100,10 +100,10 @@ Public Class fOpenDatabase
         DirectCast(MyDB, DOBase).CatchExceptions = True
         DirectCast(MyDB, DOBase).TimeOut = CInt(WelmeRo.Tools.Registry.GetUserRegValue(Kernel.RegistryPath, "TimeOut", 60))
         ' The first constructor argument is handed on to the query window as a String.
-        Dim bla As New fQueryWindow(MyDB, CType(Parameters(0), String))
+        Dim Window As New fQueryWindow(MyDB, CType(Parameters(0), String))
         ' Shown inside the main window, as fOpenDB does; this dialog stays open.
-        bla.MdiParent = Kernel.MainForm
-        bla.Show()
+        Window.MdiParent = Kernel.MainForm
+        Window.Show()
     End Sub
 
 End Class

@@ -150,9 +150,9 @@ Public Class fmdiMain
         Dim fOptions As New fOptions(Kernel.RegistryPath)
         ' A new dialog and handler are created on each open, so only that dialog's Changed event
         ' reaches this form.
-        AddHandler fOptions.Changed, AddressOf _OptionsChanged_Event
+        AddHandler fOptions.Changed, AddressOf Options_Changed
         fOptions.ShowDialog(Me)
-        RemoveHandler fOptions.Changed, AddressOf _OptionsChanged_Event
+        RemoveHandler fOptions.Changed, AddressOf Options_Changed
         fOptions.Dispose()
     End Sub
 
@@ -204,7 +204,7 @@ Public Class fmdiMain
         End Select
     End Sub
 
-    Private Sub _OptionsChanged_Event()
+    Private Sub Options_Changed()
         Dim Child As fQueryWindow
         ' Each child is cast to fQueryWindow, so an MDI child of any other type would throw
         ' InvalidCastException here.

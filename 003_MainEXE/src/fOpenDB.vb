@@ -1,6 +1,5 @@
 Imports WelmeRo
 Imports WelmeRo.DatabaseAccess
-Imports WelmeRo.DatabaseAccess.Structures
 Imports System.Resources
 
 Partial Public Class fOpenDB
@@ -82,8 +81,8 @@ Partial Public Class fOpenDB
         ' and is used as it is.
         Dim Database As OdbcDB = New OdbcDB(If(Me.cboDataSource.SelectedIndex = -1, Me.cboDataSource.Text, _DSNList(Me.cboDataSource.SelectedIndex)), Me.txtUserName.Text, Me.txtPassword.Text)
         If Not Database.ConnectionValid Then
-            MessageBox.Show("Could Not Connect." & Convert.ToChar(10) & Convert.ToChar(10) & _
-            "Error Returned From Server Was:" & Convert.ToChar(10) & _
+            MessageBox.Show("Could Not Connect." & ControlChars.Lf & ControlChars.Lf & _
+            "Error Returned From Server Was:" & ControlChars.Lf & _
             Database.LastException.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
             Database.CatchExceptions = True

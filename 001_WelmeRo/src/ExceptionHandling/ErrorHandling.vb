@@ -31,7 +31,7 @@ Namespace ExceptionHandling
     '''   thrownException = e.Exception
     '''   ep.AssemblyName = thrownException.Source
     '''   Dim fv As FileVersionInfo
-    '''   fv = fv.GetVersionInfo(Assembly.GetExecutingAssembly.Location)
+    '''   fv = FileVersionInfo.GetVersionInfo(Assembly.GetExecutingAssembly.Location)
     '''   ep.AssemblyVersion = fv.FileMajorPart &amp; "." &amp; fv.FileMinorPart &amp; "." &amp; fv.FileBuildPart
     '''   fv = Nothing
     '''   ep.Cause = thrownException.Message
@@ -120,7 +120,7 @@ Namespace ExceptionHandling
         Public Shared Sub HandleAppThreadErrors()
             ' While a handler is attached, Windows Forms sends exceptions from the UI message loop
             ' here instead of showing its own dialog, and the application keeps running after the
-            ' handler returns. As at 257, each call adds another subscription.
+            ' handler returns. As with HandleGlobalAppErrors, each call adds another subscription.
             AddHandler Application.ThreadException, AddressOf RaiseThreadException
         End Sub
 
@@ -155,10 +155,9 @@ Namespace ExceptionHandling
             thrownException = CType(e.ExceptionObject, Exception)
             ep.AssemblyName = thrownException.Source
             Dim fv As FileVersionInfo
-            ' GetVersionInfo is shared, so the unassigned fv only supplies the type.
             ' GetExecutingAssembly is this library, so the version reported is this DLL's file
             ' version, not the application's.
-            fv = fv.GetVersionInfo(Assembly.GetExecutingAssembly.Location)
+            fv = FileVersionInfo.GetVersionInfo(Assembly.GetExecutingAssembly.Location)
             ep.AssemblyVersion = fv.FileMajorPart & "." & fv.FileMinorPart & "." & fv.FileBuildPart
             fv = Nothing
             ep.Cause = thrownException.Message
@@ -194,7 +193,7 @@ Namespace ExceptionHandling
         '''   thrownException = e.Exception
         '''   ep.AssemblyName = thrownException.Source
         '''   Dim fv As FileVersionInfo
-        '''   fv = fv.GetVersionInfo(Assembly.GetExecutingAssembly.Location)
+        '''   fv = FileVersionInfo.GetVersionInfo(Assembly.GetExecutingAssembly.Location)
         '''   ep.AssemblyVersion = fv.FileMajorPart &amp; "." &amp; fv.FileMinorPart &amp; "." &amp; fv.FileBuildPart
         '''   fv = Nothing
         '''   ep.Cause = thrownException.Message
@@ -222,7 +221,7 @@ Namespace ExceptionHandling
             thrownException = e.Exception
             ep.AssemblyName = thrownException.Source
             Dim fv As FileVersionInfo
-            fv = fv.GetVersionInfo(Assembly.GetExecutingAssembly.Location)
+            fv = FileVersionInfo.GetVersionInfo(Assembly.GetExecutingAssembly.Location)
             ep.AssemblyVersion = fv.FileMajorPart & "." & fv.FileMinorPart & "." & fv.FileBuildPart
             fv = Nothing
             ep.Cause = thrownException.Message
@@ -262,7 +261,7 @@ Namespace ExceptionHandling
     '''   thrownException = e.Exception
     '''   ep.AssemblyName = thrownException.Source
     '''   Dim fv As FileVersionInfo
-    '''   fv = fv.GetVersionInfo(Assembly.GetExecutingAssembly.Location)
+    '''   fv = FileVersionInfo.GetVersionInfo(Assembly.GetExecutingAssembly.Location)
     '''   ep.AssemblyVersion = fv.FileMajorPart &amp; "." &amp; fv.FileMinorPart &amp; "." &amp; fv.FileBuildPart
     '''   fv = Nothing
     '''   ep.Cause = thrownException.Message
@@ -482,29 +481,28 @@ Namespace ExceptionHandling
         ''' </summary>
         ''' <returns>String containing the entire error details of the exception</returns>
         Public Function BuildMessage() As String
-            ' Every line ends in CR LF, built from characters 13 and 10. The cause is followed by
-            ' one blank line before the stack trace.
+            ' Every line ends in CR LF. The cause is followed by one blank line before the stack trace.
             Dim strMessage As New System.Text.StringBuilder
-            strMessage.Append("PRODUCT INFORMATION" & Convert.ToChar(13) & Convert.ToChar(10))
+            strMessage.Append("PRODUCT INFORMATION" & ControlChars.CrLf)
             ' Product name and version come from the running application. The assembly lines come
             ' from the properties the caller set.
-            strMessage.Append("   Product Name: " & Application.ProductName & Convert.ToChar(13) & Convert.ToChar(10))
-            strMessage.Append("   Product Version: " & Application.ProductVersion & Convert.ToChar(13) & Convert.ToChar(10))
-            strMessage.Append("CURRENT ASSEMBLY INFORMATION" & Convert.ToChar(13) & Convert.ToChar(10))
-            strMessage.Append("   Assembly Name: " & Me.AssemblyName & Convert.ToChar(13) & Convert.ToChar(10))
-            strMessage.Append("   Assembly Ver: " & Me.AssemblyVersion & Convert.ToChar(13) & Convert.ToChar(10))
+            strMessage.Append("   Product Name: " & Application.ProductName & ControlChars.CrLf)
+            strMessage.Append("   Product Version: " & Application.ProductVersion & ControlChars.CrLf)
+            strMessage.Append("CURRENT ASSEMBLY INFORMATION" & ControlChars.CrLf)
+            strMessage.Append("   Assembly Name: " & Me.AssemblyName & ControlChars.CrLf)
+            strMessage.Append("   Assembly Ver: " & Me.AssemblyVersion & ControlChars.CrLf)
             ' This is the time BuildMessage runs, not when the exception was thrown. Two calls on
             ' the same logger give two different times.
-            strMessage.Append("   Date & Time: " & DateTime.Now & Convert.ToChar(13) & Convert.ToChar(10))
-            strMessage.Append("REGISTRATION INFORMATION" & Convert.ToChar(13) & Convert.ToChar(10))
-            strMessage.Append("   Name: " & Me.Name & Convert.ToChar(13) & Convert.ToChar(10))
-            strMessage.Append("   Company Name: " & Me.CompanyName & Convert.ToChar(13) & Convert.ToChar(10))
+            strMessage.Append("   Date & Time: " & DateTime.Now & ControlChars.CrLf)
+            strMessage.Append("REGISTRATION INFORMATION" & ControlChars.CrLf)
+            strMessage.Append("   Name: " & Me.Name & ControlChars.CrLf)
+            strMessage.Append("   Company Name: " & Me.CompanyName & ControlChars.CrLf)
             ' ProductID is printed under the "Serial Number" label.
-            strMessage.Append("   Serial Number: " & Me.ProductID & Convert.ToChar(13) & Convert.ToChar(10))
-            strMessage.Append("ERROR MESSAGE: " & Convert.ToChar(13) & Convert.ToChar(10))
-            strMessage.Append(_Cause & Convert.ToChar(13) & Convert.ToChar(10) & Convert.ToChar(13) & Convert.ToChar(10))
-            strMessage.Append("STACK TRACE: " & Convert.ToChar(13) & Convert.ToChar(10))
-            strMessage.Append(_StackTrace & Convert.ToChar(13) & Convert.ToChar(10))
+            strMessage.Append("   Serial Number: " & Me.ProductID & ControlChars.CrLf)
+            strMessage.Append("ERROR MESSAGE: " & ControlChars.CrLf)
+            strMessage.Append(_Cause & ControlChars.CrLf & ControlChars.CrLf)
+            strMessage.Append("STACK TRACE: " & ControlChars.CrLf)
+            strMessage.Append(_StackTrace & ControlChars.CrLf)
             Return strMessage.ToString
 
         End Function

@@ -61,7 +61,7 @@ Namespace Tools
                 ' The second array starts right after the first: lengths 2 and 3 fill indices 0-1,
                 ' then 2-4.
                 Array.Copy(Array2, 0, NewArray, Array1.Length, Array2.Length)
-                Return CType(NewArray, Array)
+                Return NewArray
             Else
                 Throw New System.Exception("Both array element types must be consistent.")
             End If

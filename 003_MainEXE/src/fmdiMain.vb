@@ -2,7 +2,7 @@ Imports System.Resources
 
 Public Class fmdiMain
 
-    Dim _LocRM As New ResourceManager("MainEXE.fmdiMain", GetType(fmdiMain).Assembly)    'LocBaseline
+    Dim _LocRM As New ResourceManager("MainEXE.fmdiMain", GetType(fmdiMain).Assembly)
 
     Public Sub New()
         MyBase.New()

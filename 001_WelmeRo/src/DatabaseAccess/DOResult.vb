@@ -1,6 +1,6 @@
 Namespace DatabaseAccess
     ''' <summary>
-    ''' DOResets provides the DataObject user with a way to interact with the results of a query. It avoids returning complex results (containing Schema information) to the client, including information that the client may not want.
+    ''' DOResult provides the DataObject user with a way to interact with the results of a query. It avoids returning complex results (containing Schema information) to the client, including information that the client may not want.
     ''' </summary>
     ''' <remarks>
     ''' <para>It provides to the client only information about the query that was asked, all other information is filtered out. 
@@ -32,14 +32,12 @@ Namespace DatabaseAccess
             Me.disposedValue = True
         End Sub
 
-#Region " IDisposable Support "
         ' Do not change or add Overridable to these methods.
         ' Put cleanup code in Dispose(ByVal disposing As Boolean) above.
         Public Sub Dispose() Implements IDisposable.Dispose
             Dispose(True)
             GC.SuppressFinalize(Me)
         End Sub
-#End Region
 #End Region
         ''' <summary>
         ''' Creates a new DataObject result object from a dataset assuming the dataset has a single table. Fields arent evaluated, 

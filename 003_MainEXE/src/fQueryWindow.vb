@@ -256,42 +256,40 @@ Public Class fQueryWindow
         ' enable the new menu
         With Kernel.MainForm
             .mnuFile_NewWin.Enabled = True
-            ' These tbMain.Buttons indexes must match the button order on the main form. If that
-            ' toolbar is reordered, the wrong buttons get enabled.
-            .tbMain.Buttons(1).Enabled = True
+            .tbMain_New.Enabled = True
 
             ' enable the close menus and toolbar buttons
             .mnuFile_Close.Enabled = True
-            .tbMain.Buttons(4).Enabled = True
+            .tbMain_Close.Enabled = True
 
             ' enable the toolbar and menu button for open
             .mnuFile_Open.Enabled = True
-            .tbMain.Buttons(3).Enabled = True
+            .tbMain_Open.Enabled = True
 
             ' enable the toolbar and menu button for save
             .mnuFile_Save.Enabled = True
-            .tbMain.Buttons(5).Enabled = True
+            .tbMain_Save.Enabled = True
 
             ' enable the toolbar and menu button for save
             .mnuFile_SaveAs.Enabled = True
             .mnuFile_Print.Enabled = True
-            .tbMain.Buttons(6).Enabled = True
+            .tbMain_Print.Enabled = True
 
             ' enable the menu and toolbar button for execute
             .mnuTools_RunQuery.Enabled = True
-            .tbMain.Buttons(8).Enabled = True
+            .tbMain_Run.Enabled = True
 
             ' enables the menu and toolbar button for stop
             .mnuTools_StopQuery.Enabled = True
-            .tbMain.Buttons(9).Enabled = True
+            .tbMain_Stop.Enabled = True
 
             'enable the tools export menu and toolbar button
             .mnuFile_Export.Enabled = True
-            .tbMain.Buttons(11).Enabled = True
+            .tbMain_Export.Enabled = True
 
             ' enable the tools find menu and toolbar button
             .mnuTools_Find.Enabled = True
-            .tbMain.Buttons(13).Enabled = True
+            .tbMain_Search.Enabled = True
         End With
 
         ' set the current form title

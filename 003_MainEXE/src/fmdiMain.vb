@@ -176,7 +176,7 @@ Public Class fmdiMain
     Private Sub tbMain_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbMain.ButtonClick
         ' The cases are positions in tbMain.Buttons, so they follow the order given to AddRange in
         ' the designer. Separators sit at 2, 7, 10 and 12 and match no case. Reordering buttons
-        ' means updating this list and ResetControlStates together.
+        ' means updating this list.
         Select Case tbMain.Buttons.IndexOf(e.Button)
             Case 0  'Open Database
                 Me.mnuFile_OpenDatabase.PerformClick()
@@ -214,30 +214,29 @@ Public Class fmdiMain
     End Sub
 
     ''' <summary>
-    ''' Disables each command along with its toolbar button by position: NewWin 1, Open 3, Close 4,
-    ''' Save 5, Print 6, Run 8, Stop 9, Export 11, Find 13. Open Data Source, Options and Exit stay
+    ''' Disables each command along with its toolbar button. Open Data Source, Options and Exit stay
     ''' enabled so a data source can still be opened.
     ''' </summary>
     Public Sub ResetControlStates()
         Me.mnuFile_NewWin.Enabled = False
-        Me.tbMain.Buttons(1).Enabled = False
+        Me.tbMain_New.Enabled = False
         Me.mnuFile_Close.Enabled = False
-        Me.tbMain.Buttons(4).Enabled = False
+        Me.tbMain_Close.Enabled = False
         Me.mnuFile_Open.Enabled = False
-        Me.tbMain.Buttons(3).Enabled = False
+        Me.tbMain_Open.Enabled = False
         Me.mnuFile_Save.Enabled = False
-        Me.tbMain.Buttons(5).Enabled = False
+        Me.tbMain_Save.Enabled = False
         Me.mnuFile_SaveAs.Enabled = False
         Me.mnuFile_Print.Enabled = False
-        Me.tbMain.Buttons(6).Enabled = False
+        Me.tbMain_Print.Enabled = False
         Me.mnuTools_RunQuery.Enabled = False
-        Me.tbMain.Buttons(8).Enabled = False
+        Me.tbMain_Run.Enabled = False
         Me.mnuTools_StopQuery.Enabled = False
-        Me.tbMain.Buttons(9).Enabled = False
+        Me.tbMain_Stop.Enabled = False
         Me.mnuFile_Export.Enabled = False
-        Me.tbMain.Buttons(11).Enabled = False
+        Me.tbMain_Export.Enabled = False
         Me.mnuTools_Find.Enabled = False
-        Me.tbMain.Buttons(13).Enabled = False
+        Me.tbMain_Search.Enabled = False
     End Sub
 
     Public Sub AgentThreadStart()

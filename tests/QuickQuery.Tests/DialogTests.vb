@@ -64,8 +64,8 @@ Public Class DialogTests
             Dim Window As fQueryWindow = Sample.OpenQueryWindow(Sample.FreshSource())
             Window.QueryText = "SELECT Code FROM Regions WHERE Code = 'A' ORDER BY Code"
             Window.txtQuery.Select(Window.QueryText.Length, 0)
-            Assert.True(Kernel.MainForm.tbMain.Buttons(13).Enabled)
-            Sample.ClickButton(Kernel.MainForm.tbMain.Buttons(13))
+            Assert.True(Kernel.MainForm.tbMain_Search.Enabled)
+            Sample.ClickButton(Kernel.MainForm.tbMain_Search)
             Dim Finder As fFind = Application.OpenForms.OfType(Of fFind).Single()
             Finder.txtFind.Text = "code"
             Finder.cmdFind.PerformClick()
@@ -158,7 +158,7 @@ Public Class DialogTests
             Dim Second As fQueryWindow = Kernel.MainForm.ActiveMdiChild
             Assert.NotSame(First, Second)
             Assert.True(Kernel.MainForm.mnuTools_RunQuery.Enabled)
-            Assert.True(Kernel.MainForm.tbMain.Buttons(8).Enabled)
+            Assert.True(Kernel.MainForm.tbMain_Run.Enabled)
 
             Kernel.MainForm.mnuWindow_TileVertical.PerformClick()
             Assert.Equal(First.Top, Second.Top)
@@ -175,7 +175,7 @@ Public Class DialogTests
             Application.DoEvents()
             Assert.Empty(Kernel.MainForm.MdiChildren)
             Assert.False(Kernel.MainForm.mnuTools_RunQuery.Enabled)
-            Assert.False(Kernel.MainForm.tbMain.Buttons(8).Enabled)
+            Assert.False(Kernel.MainForm.tbMain_Run.Enabled)
             Kernel.MainForm.Dispose()
         End Using
     End Sub

@@ -34,7 +34,7 @@ Partial Class fOptions
     Friend WithEvents lvcolSample As System.Windows.Forms.ColumnHeader
     Friend WithEvents cmdBackColorOpen As System.Windows.Forms.Button
     Friend WithEvents cmdlvBackColorOpen As System.Windows.Forms.Button
-    Friend WithEvents lbllbBackgroundColor As System.Windows.Forms.Label
+    Friend WithEvents lbllvBackgroundColor As System.Windows.Forms.Label
     Friend WithEvents cmdlvFontOpen As System.Windows.Forms.Button
     Friend WithEvents lbllvFontName As System.Windows.Forms.Label
     Friend WithEvents cmdlvcolFont As System.Windows.Forms.Button
@@ -73,7 +73,7 @@ Partial Class fOptions
         Me.cmdlvcolFont = New System.Windows.Forms.Button
         Me.lbllvColFontName = New System.Windows.Forms.Label
         Me.cmdlvBackColorOpen = New System.Windows.Forms.Button
-        Me.lbllbBackgroundColor = New System.Windows.Forms.Label
+        Me.lbllvBackgroundColor = New System.Windows.Forms.Label
         Me.cmdlvFontOpen = New System.Windows.Forms.Button
         Me.lbllvFontName = New System.Windows.Forms.Label
         Me.grpTextSample = New System.Windows.Forms.GroupBox
@@ -176,7 +176,7 @@ Partial Class fOptions
         Me.GroupBox2.Controls.Add(Me.cmdlvcolFont)
         Me.GroupBox2.Controls.Add(Me.lbllvColFontName)
         Me.GroupBox2.Controls.Add(Me.cmdlvBackColorOpen)
-        Me.GroupBox2.Controls.Add(Me.lbllbBackgroundColor)
+        Me.GroupBox2.Controls.Add(Me.lbllvBackgroundColor)
         Me.GroupBox2.Controls.Add(Me.cmdlvFontOpen)
         Me.GroupBox2.Controls.Add(Me.lbllvFontName)
         Me.GroupBox2.Location = New System.Drawing.Point(4, 74)
@@ -233,14 +233,14 @@ Partial Class fOptions
         Me.cmdlvBackColorOpen.TabIndex = 4
         Me.cmdlvBackColorOpen.Text = "..."
         '
-        'lbllbBackgroundColor
+        'lbllvBackgroundColor
         '
-        Me.lbllbBackgroundColor.Location = New System.Drawing.Point(8, 42)
-        Me.lbllbBackgroundColor.Name = "lbllbBackgroundColor"
-        Me.lbllbBackgroundColor.Size = New System.Drawing.Size(172, 14)
-        Me.lbllbBackgroundColor.TabIndex = 3
-        Me.lbllbBackgroundColor.Text = "Background Color"
-        Me.lbllbBackgroundColor.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lbllvBackgroundColor.Location = New System.Drawing.Point(8, 42)
+        Me.lbllvBackgroundColor.Name = "lbllvBackgroundColor"
+        Me.lbllvBackgroundColor.Size = New System.Drawing.Size(172, 14)
+        Me.lbllvBackgroundColor.TabIndex = 3
+        Me.lbllvBackgroundColor.Text = "Background Color"
+        Me.lbllvBackgroundColor.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'cmdlvFontOpen
         '

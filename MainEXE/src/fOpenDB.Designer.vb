@@ -160,7 +160,7 @@ Partial Class fOpenDB
         Me.Controls.Add(Me.lblDescription)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
         Me.ControlBox = False
-        Me.Name = "fOpenDSN"
+        Me.Name = "fOpenDB"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Open Data Source"

@@ -5,7 +5,7 @@
 Public Class fQueryWindow
     Inherits System.Windows.Forms.Form
 
-#Region "Private Delegates"
+#Region "Private Variables and Delegates"
     ' ------------------------------------------------------------------------
     ' V A R I A B L E S ----------------------------------------------------
     ' ------------------------------------------------------------------------

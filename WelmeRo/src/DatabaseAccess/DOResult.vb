@@ -145,7 +145,7 @@ Namespace DatabaseAccess
         ''' <param name="rowIndex">Row</param>
         ''' <param name="colIndex">Column</param>
         ''' <returns>Returns the object value from the row and column specified.</returns>
-        ''' <remarks>The result will need to be cast into the appropriate type, based upon your sql statement for the data returned or based on where the SQLExecContext object can be inspected as to the type information prior to execution of the sql statement.</remarks>
+        ''' <remarks>The result will need to be cast into the appropriate type, based upon your sql statement for the data returned or based on where the DataObject object can be inspected as to the type information prior to execution of the sql statement.</remarks>
         Public Function GetValue(ByVal rowIndex As Integer, ByVal colIndex As Integer) As Object
             Return _DataSet.Tables(0).Rows(rowIndex).Item(colIndex)
         End Function

@@ -79,11 +79,11 @@ Namespace ExceptionHandling
 #Region " Public Methods "
 
         ''' <summary>
-        ''' This event handler is used to capture all unhandled exceptions in your appliation that did not catch them at the thread level. Responds to AppDomain.UnhandledExceptionHandler event. 
+        ''' This event handler is used to capture all unhandled exceptions in your appliation that did not catch them at the thread level. Responds to AppDomain.UnhandledException event. 
         ''' Call this from Main or within a Form Load event handler.<para>This maps to the AppDomain.UnhandledException event which triggers on global, unhandled exceptions.</para>
         ''' </summary>
         ''' <example>
-        ''' <para>This sample demonstrates how to respond to a global error at the AppDomain.UnhandledExceptionHandler level using a wrapper class for global error handling.</para>
+        ''' <para>This sample demonstrates how to respond to a global error at the AppDomain.UnhandledException level using a wrapper class for global error handling.</para>
         ''' <code>Private Sub Application_Startup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Startup
         '''    WelmeRo.ExceptionHandling.ErrorHandling.HandleGlobalAppErrors()
         ''' End Sub
@@ -97,7 +97,7 @@ Namespace ExceptionHandling
         End Sub
 
         ''' <summary>
-        ''' This method will remove the event handler that processes errors for global unhandled exceptions. Responds to AppDomain.UnhandledExceptionHandler event.
+        ''' This method will remove the event handler that processes errors for global unhandled exceptions. Responds to AppDomain.UnhandledException event.
         ''' </summary>
         ''' <remarks>For Applications only.</remarks>
         Public Shared Sub UnHandleGlobalAppErrors()
@@ -107,7 +107,7 @@ Namespace ExceptionHandling
         End Sub
 
         ''' <summary>
-        ''' This handler receives all unhandled exceptions in a WinForms application at the thread level. When this method is called, all subsequent errors in an application will be handled by the ApplicationThreadError handler. Responds to Application.ThreadExceptionHandler event.
+        ''' This handler receives all unhandled exceptions in a WinForms application at the thread level. When this method is called, all subsequent errors in an application will be handled by the RaiseThreadException handler. Responds to Application.ThreadException event.
         ''' <para>This is the place to know when your application is likely to crash -- it is responsible for decisions about presenting a dialog to the screen to notify the user that an exception has been raised and the first level of handling the exception.</para>
         ''' </summary>
         ''' <example>
@@ -125,7 +125,7 @@ Namespace ExceptionHandling
         End Sub
 
         ''' <summary>
-        ''' Removes the event handler that processes errors for WinForms application threads. Responds to Application.ThreadExceptionHandler event.
+        ''' Removes the event handler that processes errors for WinForms application threads. Responds to Application.ThreadException event.
         ''' </summary>
         <System.Security.Permissions.UIPermission(System.Security.Permissions.SecurityAction.Demand, Window:=System.Security.Permissions.UIPermissionWindow.SafeSubWindows)> _
         Public Shared Sub UnHandleAppThreadErrors()
@@ -177,7 +177,7 @@ Namespace ExceptionHandling
         End Sub
 
         ''' <summary>
-        ''' Traps and processes errors not caught by the application thread. Built as a generalized handler to consolidate common operations performed when certain types of errors occur. Responds to Application.ThreadExceptionHandler.
+        ''' Traps and processes errors not caught by the application thread. Built as a generalized handler to consolidate common operations performed when certain types of errors occur. Responds to Application.ThreadException.
         ''' </summary>
         ''' <param name="sender">System.Object</param>
         ''' <param name="e">ThreadExceptionEventArgs</param>
@@ -207,7 +207,7 @@ Namespace ExceptionHandling
         ''' </example></para>
         ''' </description>
         ''' <remarks>
-        ''' <permission cref="System.Windows.Forms.UserInterfacePermission">Demands SafeSubWindows. If defined under partial trust, creating this control may throw a SecurityException.</permission>
+        ''' <permission cref="System.Security.Permissions.UIPermission">Demands SafeSubWindows. If defined under partial trust, creating this control may throw a SecurityException.</permission>
         ''' </remarks>
         <System.Security.Permissions.UIPermission(System.Security.Permissions.SecurityAction.Demand, Window:=System.Security.Permissions.UIPermissionWindow.SafeSubWindows)> _
         Private Shared Sub RaiseThreadException(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)

@@ -65,7 +65,7 @@ Namespace Tools
         ''' <param name="namespacePath">Path within the assembly to find the specified resource. Ex: Namespace.Folder.Folder.ImageFilename</param>
         ''' <param name="fromAssembly">Assembly object</param>
         ''' <returns>Array of System.Byte type</returns>
-        ''' <remarks>Returns an array type (SoundPlay.Play Method takes an array) -- so this is better input to the PlayStream methods than Play methods. </remarks>
+        ''' <remarks>Returns a byte array, which My.Computer.Audio.Play takes as it is.</remarks>
         Public Shared Function GetResourceSound(ByVal namespacePath As String, _
             ByVal fromAssembly As Assembly) As System.Byte()
             If fromAssembly Is Nothing Then Throw New ArgumentNullException("fromAssembly")

@@ -15,7 +15,7 @@ Public Class StaticCodeDesc
     Private _TableName As String
     Private _IsNumeric As Boolean
     '
-    ' Costructors
+    ' Constructors
     '
     Public Sub New(ByVal iDO As IDO, ByVal tableName As String, ByVal isNumeric As Boolean)
         _TableName = tableName

@@ -77,7 +77,6 @@ Public Class fmdiMain
     End Sub
 
     Private Sub mnuFile_Open_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFile_Open.Click
-        Dim Dialog As New OpenFileDialog
         ' The File and Tools handlers act only when the active child is an fQueryWindow; otherwise
         ' the click does nothing.
         If TypeOf Me.ActiveMdiChild Is fQueryWindow Then

@@ -76,10 +76,8 @@ Public Class QueryResultPrinter
         Dim CurrentField, SQLIndex, CurrentSQLLine As Integer
         Dim SQLSubString As String = ""
         Dim HeaderFields As String = ""
-        Dim CurrentPage As PageSection
 
-        CurrentPage = NewPage
-        With CurrentPage
+        With NewPage
             .AddLine(_LocRM.GetString("1") & New String(" "c, 45) & _LocRM.GetString("6") & " " & PageNumber)
             .AddLine(New String("-"c, 85))
             .AddLine(_LocRM.GetString("2") & ":")

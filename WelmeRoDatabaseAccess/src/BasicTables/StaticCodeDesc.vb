@@ -134,9 +134,9 @@ Public Class StaticCodeDesc
     ''' both "AZ" and "A9" give "A0".
     ''' </summary>
     Public Function GetNextCode() As Object
-        Dim tmpCode As String
-        Dim code As Byte
-        Dim tmp As String
+        Dim lastCode As String
+        Dim lastChar As Byte
+        Dim nextCode As String
         Dim data As Array
         data = _iDO.GetData("SELECT TOP 1 Code FROM " & _TableName & " ORDER BY Code DESC").ToArray
         ' An empty table gives no rows: the first code is 1, or "A" for text codes.
@@ -144,16 +144,16 @@ Public Class StaticCodeDesc
         If _IsNumeric Then
             Return CInt(data.GetValue(0, 0)) + 1
         Else
-            tmpCode = CStr(data.GetValue(0, 0))
-            code = Encoding.ASCII.GetBytes(tmpCode.Substring(tmpCode.Length - 1, 1))(0)
-            tmp = (tmpCode.Substring(0, tmpCode.Length - 1)) & Convert.ToChar(code + 1)
-            Select Case CInt(code + 1)
+            lastCode = CStr(data.GetValue(0, 0))
+            lastChar = Encoding.ASCII.GetBytes(lastCode.Substring(lastCode.Length - 1, 1))(0)
+            nextCode = (lastCode.Substring(0, lastCode.Length - 1)) & Convert.ToChar(lastChar + 1)
+            Select Case CInt(lastChar + 1)
                 Case 65 To 90
-                    Return (tmp)
+                    Return (nextCode)
                 Case 48 To 57
-                    Return (tmp)
+                    Return (nextCode)
                 Case Else
-                    Return tmpCode.Substring(0, (tmpCode.Length - 1)) & "0"
+                    Return lastCode.Substring(0, (lastCode.Length - 1)) & "0"
             End Select
         End If
     End Function

@@ -3,7 +3,7 @@ Imports WelmeRo.DatabaseAccess.TableStructures
 Imports WelmeRo.Tools
 
 ''' <summary>
-''' W7, D2 and D4 through OdbcDB on the stubs/ data source, as a caller of the library uses them.
+''' DOResult, the DSN helpers and StaticCodeDesc through OdbcDB on the stubs/ data source, as a caller of the library uses them.
 ''' </summary>
 Public Class DataAccessTests
 

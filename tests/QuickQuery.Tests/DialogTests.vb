@@ -2,7 +2,7 @@ Imports System.IO
 Imports WelmeRo.Tools
 
 ''' <summary>
-''' P7, P10, P11, P12, P13, P14: the query window's scripts and the program's dialogs.
+''' The query window's scripts, Find, Options, About, the Window menu and the clipboard commands.
 ''' </summary>
 Public Class DialogTests
 

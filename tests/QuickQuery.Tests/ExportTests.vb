@@ -2,7 +2,7 @@ Imports System.IO
 Imports NPOI.HSSF.UserModel
 
 ''' <summary>
-''' P8 and D1's exports: fExportTo drives DSOThread as File > Export does, behind the registration
+''' Export and the data source's exports: fExportTo drives DSOThread as File > Export does, behind the registration
 ''' check; the data source writes XML and CSV, NPOI the .xls.
 ''' </summary>
 Public Class ExportTests

@@ -5,11 +5,11 @@ Imports WelmeRo.ExceptionHandling
 Imports WelmeRo.Tools
 
 ''' <summary>
-''' W1 to W6 and P15: the public calls of the WelmeRo library, run on this machine.
+''' The public calls of the WelmeRo library and the error report, run on this machine.
 ''' </summary>
 Public Class LibraryTests
 
-    Private Const TestKey As String = "Software\QuickQueryTests\W1"
+    Private Const TestKey As String = "Software\QuickQueryTests\Registry"
 
     <Fact>
     Public Sub RegistryKeepsValuesAndListsInBothHives()

@@ -1,5 +1,5 @@
 ''' <summary>
-''' D1: OdbcDB against the stubs/ SQLite data source.
+''' OdbcDB against the stubs/ SQLite data source.
 ''' </summary>
 Public Class OdbcDBTests
 

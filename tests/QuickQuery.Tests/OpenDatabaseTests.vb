@@ -1,5 +1,5 @@
 ''' <summary>
-''' P3 and D3: fOpenDatabase, opened from the main window's toolbar, and the OLE DB data sources'
+''' fOpenDatabase, opened from the main window's toolbar, and the OLE DB data sources'
 ''' connection strings. The OLE DB providers can't be had under Mono.
 ''' </summary>
 Public Class OpenDatabaseTests

@@ -2,7 +2,7 @@ Imports System.Diagnostics
 Imports WelmeRo.Printing
 
 ''' <summary>
-''' P9 and W8: a query's result laid out as fixed-width text pages and previewed.
+''' Print: a query's result laid out as fixed-width text pages and previewed.
 ''' </summary>
 Public Class PrintTests
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' P2, P4, P5, P6: File > Open Data Source and the query window, on the stubs/ data source.
+''' File > Open Data Source and the query window: run, stop and new window, on the stubs/ data source.
 ''' </summary>
 Public Class QueryWindowTests
 
